@@ -174,9 +174,9 @@ Public MustInherit Class LicenciamentoBase
 
 			Dim mac_addresses = networkInterfaces.Select(Function(nic) nic.GetPhysicalAddress().ToString())
 			Dim i As Integer
-			For Each Str In mac_addresses
+			For Each Mac As String In mac_addresses
 				Dim md5 As MD5 = MD5.Create()
-				Dim inputBytes() As Byte = Encoding.UTF8.GetBytes(Str & Me.NomeProduto)
+				Dim inputBytes() As Byte = Encoding.UTF8.GetBytes(Mac & Me.NomeProduto)
 				Dim hash() As Byte = md5.ComputeHash(inputBytes)
 
 				' Add the hash value

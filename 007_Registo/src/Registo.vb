@@ -22,13 +22,12 @@ Public Class Registo
     Public Event Limpo As LimpoEventHandler
 
     ''' <summary>
-    ''' This returns the entry whose key is Count - 1. That is the last one added only while the
-    ''' keys run from 0 to Count - 1 with no gaps.
+    ''' This returns the entry with the highest key, the last one added.
     ''' </summary>
     Public ReadOnly Property UltimaEntrada As EntradaRegisto
         Get
             If pLog.Count > 0 Then
-                Return pLog(pLog.Count - 1)
+                Return pLog(pLog.Keys.Max)
             Else
                 Return Nothing
             End If
@@ -129,7 +128,7 @@ Public Class Registo
         If SaveDlg.FileName.Length > 0 Then
             Dim SW As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(SaveDlg.FileName, True)
             SW.AutoFlush = True
-            For i As Integer = 0 To pLog.Count - 1
+            For Each i As Integer In pLog.Keys.OrderBy(Function(k) k)
                 SW.Write(pLog(i).ParaTexto())
                 SW.WriteLine()
             Next
@@ -150,8 +149,8 @@ Public Class Registo
         ' Exceptions are swallowed here, including those thrown by Alterado handlers or by
         ' subclass overrides.
         Try
-            ' The new Id is the number of entries already held, e.g. 3 entries give Id 3.
-            Dim e As New EntradaRegisto(pLog.Count, Tipo, Categoria, Descricao, Detalhe, Codigo)
+            ' The new Id follows the highest one held, so it stays free after Limpar leaves gaps.
+            Dim e As New EntradaRegisto(If(pLog.IsEmpty, 0, pLog.Keys.Max + 1), Tipo, Categoria, Descricao, Detalhe, Codigo)
             AdicionaEntrada(e)
         Catch ex As Exception
         End Try
