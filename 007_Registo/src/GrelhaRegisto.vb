@@ -47,7 +47,8 @@ Public Class GrelhaRegisto
     Private Sub RegistoAlterado(e As EntradaRegisto)
         ' Alterado may be raised off the UI thread, so the row is queued to the grid's thread.
         ' BeginInvoke returns at once, and entries are added later in the order they were queued.
-        GridControlLog.BeginInvoke(New RegistoAlteradoDelegate(AddressOf AddRow), New Object() {e})
+        ' Before the grid has a window there is no thread to queue to, so the row is added at once.
+        If GridControlLog.IsHandleCreated Then GridControlLog.BeginInvoke(New RegistoAlteradoDelegate(AddressOf AddRow), New Object() {e}) Else AddRow(e)
     End Sub
 
     Delegate Sub RegistoAlteradoDelegate(e As EntradaRegisto)

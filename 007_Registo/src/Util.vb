@@ -18,9 +18,9 @@ Public Module Util
             Dim Enviar As New MailMessage()
             SmtpMail.UseDefaultCredentials = False
             SmtpMail.Credentials = New System.Net.NetworkCredential("copiasseguranca@empresa.example", "<SMTP_PASSWORD>")
-            SmtpMail.Port = 25
+            SmtpMail.Port = My.Settings.SmtpPorta
             SmtpMail.EnableSsl = False
-            SmtpMail.Host = "mail.empresa.example"
+            SmtpMail.Host = My.Settings.SmtpServidor
             Enviar = New MailMessage()
             Enviar.From = New MailAddress("copiasseguranca@empresa.example")
             Enviar.To.Add(Endereco)
