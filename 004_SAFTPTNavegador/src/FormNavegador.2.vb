@@ -14,11 +14,11 @@ Partial Public Class FormNavegador
     ''' Makes every view of each grid control read-only and hides its group expand buttons, so the
     ''' grids only display the loaded data.
     ''' </summary>
-    Protected Sub PrepararGrelhas(ByVal Controlos As Windows.Forms.Form.ControlCollection)
+    Protected Sub PrepararGrelhas(ByVal Controlos As Windows.Forms.Control.ControlCollection)
 
         Try
 
-            For Each ControloGrelha As Windows.Forms.Control In Controls
+            For Each ControloGrelha As Windows.Forms.Control In Controlos
 
                 ' Matches the exact runtime type only, so a control derived from GridControl is
                 ' skipped.
@@ -45,7 +45,7 @@ Partial Public Class FormNavegador
 
     End Sub
 
-    Private Sub FormNavegador_Load(sender As Object, e As EventArgs)
+    Private Sub FormNavegador_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         PrepararGrelhas(Controls)
     End Sub
 

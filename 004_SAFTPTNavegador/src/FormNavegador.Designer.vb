@@ -14,7 +14,7 @@ Partial Class FormNavegador
         Me.SplitContainerControl1 = New DevExpress.XtraEditors.SplitContainerControl()
         Me.GridControlJournals = New DevExpress.XtraGrid.GridControl()
         Me.JournalBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.DataSetSAFTPT = New SAFTPT.Navegador.DataSetSAFTPT()
+        Me.DataSetSAFTPT = New SAFTPT.DataSetSAFTPT()
         Me.GridViewJournals = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.colJournalID = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.colDescription = New DevExpress.XtraGrid.Columns.GridColumn()

@@ -299,6 +299,8 @@ Namespace XtraGrid.Views.Grid
             If _Grelha Is Nothing OrElse Inicializando OrElse _APreencher OrElse _GridControl.Inicializando Then Return
             _Grelha.DataSource = Nothing
             _Grelha.Columns.Clear()
+            Dim Origem = TryCast(_GridControl.DataSource, BindingSource)
+            If Origem IsNot Nothing AndAlso Origem.DataMember = "" AndAlso _GridControl.MembroDaOrigem <> "" Then DarMembro(Origem, _GridControl.MembroDaOrigem)
             _Lista = ObterLista(_GridControl.DataSource, _GridControl.DataMember)
             _Vista = _Lista
             Dim Ordem = OrdemDaVista()
@@ -335,8 +337,20 @@ Namespace XtraGrid.Views.Grid
             Dim Membro = Detalhe.DataMember
             _Grelha.DataSource = Nothing
             Detalhe.DataMember = ""
-            Detalhe.DataMember = Membro
-            _Grelha.DataSource = _Vista
+            DarMembro(Detalhe, Membro)
+            ' The related rows' fields are known only once the master has a row.
+            Vincular()
+        End Sub
+
+        ''' <summary>
+        ''' Mono throws ArgumentException while the master (a relation itself) has no row yet, and
+        ''' keeps the name: the relation is taken again when the master's row changes.
+        ''' </summary>
+        Private Shared Sub DarMembro(Detalhe As BindingSource, Membro As String)
+            Try
+                Detalhe.DataMember = Membro
+            Catch ex As ArgumentException
+            End Try
         End Sub
 
         ''' <summary>The list the grid shows: a DataTable's view, a BindingSource, a list, or any enumerable copied to a list.</summary>

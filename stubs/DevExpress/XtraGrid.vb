@@ -61,12 +61,20 @@ Namespace XtraGrid
             AddHandler Grelha.Enter, Sub() UltimaFocada = Me
         End Sub
 
+        ''' <summary>
+        ''' The relation last given to a BindingSource DataSource: Mono's BindingSource forgets it when
+        ''' its own DataSource, a BindingSource still initializing, is set after it, as designers do.
+        ''' </summary>
+        Friend MembroDaOrigem As String = ""
+
         Public Property DataSource As Object
             Get
                 Return _DataSource
             End Get
             Set(value As Object)
                 _DataSource = value
+                Dim Origem = TryCast(value, BindingSource)
+                If Origem IsNot Nothing Then AddHandler Origem.DataMemberChanged, Sub() If Origem.DataMember <> "" Then MembroDaOrigem = Origem.DataMember
                 _MainView?.Vincular()
             End Set
         End Property

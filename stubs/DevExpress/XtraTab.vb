@@ -24,6 +24,8 @@ Namespace XtraTab
         Implements ISupportInitialize
 
         Private _Anterior As XtraTabPage
+        ''' <summary>The page chosen before it was added (designers do so); shown at EndInit.</summary>
+        Private _Pedida As XtraTabPage
         Public Event SelectedPageChanged As TabPageChangedEventHandler
 
         Public Property SelectedTabPage As XtraTabPage
@@ -31,6 +33,7 @@ Namespace XtraTab
                 Return TryCast(SelectedTab, XtraTabPage)
             End Get
             Set(value As XtraTabPage)
+                _Pedida = value
                 SelectedTab = value
             End Set
         End Property
@@ -55,6 +58,7 @@ Namespace XtraTab
         Private Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
         Private Sub EndInit() Implements ISupportInitialize.EndInit
+            If _Pedida IsNot Nothing AndAlso TabPages.Contains(_Pedida) Then SelectedTab = _Pedida
         End Sub
     End Class
 
