@@ -22,9 +22,9 @@ Public Class AddonERPPrimaveraImportadorCBL
             Dim lc = New Licenciamento.Licenciamento(Me.GetType.Assembly, BSO.Licenca.Utilizador)
             Dim versaodemo = True
 
-            ' Any state other than Registado offers the demo. Yes opens registration and rechecks
+            ' Any state other than Ok offers the demo. Yes opens registration and rechecks
             ' the state, and No continues in demo mode.
-            If lc.Estado <> Licenciamento.Util.EstadoLicencaEnum.Registado Then
+            If lc.Estado <> Licenciamento.Util.EstadoLicencaEnum.Ok Then
                 Dim result = lc.MostarVersaoDemo("RALRIVEL", "A versão de demonstração tem as seguintes limitações: " & vbNewLine _
                     & "Descrição da Conta/Cliente/Fornecedor = RALRIVEL Versão de Demonstração" & vbNewLine _
                     & "Número máximo de movimentos a importar = " & 250, My.Resources.splash_screen_100)
@@ -33,7 +33,7 @@ Public Class AddonERPPrimaveraImportadorCBL
                     Return Nothing
                 ElseIf result = Windows.Forms.DialogResult.Yes Then
                     lc.MostarLicenciamento()
-                    If lc.Estado <> EstadoLicencaEnum.Registado Then
+                    If lc.Estado <> EstadoLicencaEnum.Ok Then
                         Return Nothing
                     Else
                         versaodemo = False

@@ -246,7 +246,7 @@ Friend Class FormImportador
         Licenca.MostarLicenciamento()
         ' If the licence is not valid after the dialog closes, the form closes. FormClosing still
         ' saves the settings.
-        If Licenca.Estado() <> Licenciamento.Util.EstadoLicencaEnum.Valida Then
+        If Licenca.Estado() <> Licenciamento.Util.EstadoLicencaEnum.Ok Then
             Me.Close()
         End If
     End Sub

@@ -534,7 +534,7 @@ Friend Class Importador
         Set(ByVal value As String)
             If _OpcaoDiaAbertura <> value Then
                 _OpcaoDiaAbertura = value
-                NotifyPropertyChanged("DiaAbertura")
+                NotifyPropertyChanged("OpcaoDiaAbertura")
             End If
         End Set
     End Property
@@ -547,7 +547,7 @@ Friend Class Importador
         Set(ByVal value As String)
             If _OpcaoMesAbertura <> value Then
                 _OpcaoMesAbertura = value
-                NotifyPropertyChanged("MesAbertura")
+                NotifyPropertyChanged("OpcaoMesAbertura")
             End If
         End Set
     End Property

@@ -23,16 +23,6 @@ Partial Friend Class ImportadorInterface
     ''' </summary>
     Protected Property _Motor As New Importador
 
-    Protected Property _Mascara As String = ""
-
-    Protected Property _RegraEntidadeDe As String = ""
-
-    Protected Property _RegraEntidadePara As String = ""
-
-    ''' <summary>
-    ''' The default entity mask combines postal code and tax number.
-    ''' </summary>
-    Protected Property _MascaraEntidade As String = "[CP][NIF]"
 
     ' 2012.06.06 - Mostrar apenas contas que movimentaram
     Protected _OpcaoMostrarApenasContasComMovimento As Boolean = True

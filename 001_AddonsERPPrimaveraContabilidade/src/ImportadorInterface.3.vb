@@ -18,7 +18,6 @@ Partial Friend Class ImportadorInterface
     Public WithEvents XtraTabControlMain As DevExpress.XtraTab.XtraTabControl
 
 
-    Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 
     ''' <summary>
     ''' info should be the exact property name so bindings can match it. RaiseEvent does nothing
@@ -69,7 +68,6 @@ Partial Friend Class ImportadorInterface
 
 #Region "Propriedades"
 
-    Protected Property _Motor As Importador
     ''' <summary>
     ''' Setting Motor does not pass it the current ErpBS. A Motor replaced after ErpBS was set gets
     ''' no ErpBS until ErpBS is assigned again.
@@ -84,11 +82,6 @@ Partial Friend Class ImportadorInterface
     End Property
 
 
-    Protected Property _Mascara As String
-
-    Protected Property _RegraEntidadeDe As String
-    Protected Property _RegraEntidadePara As String
-    Protected Property _MascaraEntidade As String
 
 #End Region
 End Class

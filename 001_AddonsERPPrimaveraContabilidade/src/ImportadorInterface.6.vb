@@ -347,7 +347,7 @@ Partial Friend Class ImportadorInterface
         End If
 
       ElseIf tab = XtraTabPageTiposDocumento.Name Then
-        GridViewTipoDocumento.CopyToClipboard()
+        GridViewRegrasTipoDocumento.CopyToClipboard()
       ElseIf tab = XtraTabPageClientes.Name Then
         GridViewRegrasClientes.CopyToClipboard()
       ElseIf tab = XtraTabPageFornecedores.Name Then

@@ -47,7 +47,7 @@ Partial Class ImportadorInterface
                 Dim Row As DataSetERP.FornecedoresRow = CType(e.Row.row, DataSetERP.FornecedoresRow)
 
                 If e.Column.FieldName = GridColumnFornecedorSupplierId.Name Then
-                    e.Value = Motor.Clientes.ObterEntidadeID(Row.Fornecedor)
+                    e.Value = Motor.Fornecedores.ObterEntidadeID(Row.Fornecedor)
                 ElseIf e.Column.FieldName = GridColumnFornecedorNovo.Name Then
                     ' True only for suppliers added after loading, as with customers.
                     e.Value = (Row.RowState = DataRowState.Added)
@@ -74,7 +74,7 @@ Partial Friend Class MotorGcp900
     ''' </summary>
     Protected Paises As New Dictionary(Of String, String)
 
-    Sub New(ByVal ImportadorCBL As SAFTPT.Importador, ByVal ERP As Interop.ErpBS900.ErpBS)
+    Sub New(ByVal ImportadorCBL As Importador, ByVal ERP As Interop.ErpBS900.ErpBS)
         MyBase.New(ImportadorCBL)
         Me.ERP = ERP
     End Sub

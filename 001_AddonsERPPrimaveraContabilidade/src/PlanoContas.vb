@@ -171,7 +171,7 @@ Class PlanoContas
                         End If
                     Next
 
-                    If ContadorAviaNovoPara > Maximo Then
+                    If Not Disponivel Then
                         MsgBox("A máscara de sufixo " & PartePara & " é insuficiente para o número de contas copiar (" & CStr(ParaAdicionarMovimento.Count) & ") altere máscara de sufixo.", MsgBoxStyle.Information, "Importador de SAFT-PT de Contabilidade")
                         Return False
                     End If

@@ -151,4 +151,11 @@ Module Util
         Aviso
     End Enum
 
+    ''' <summary>
+    ''' Priority passed as the code of a log entry.
+    ''' </summary>
+    Public Enum PrioridadeDeRegisto
+        Alta = 1
+    End Enum
+
 End Module

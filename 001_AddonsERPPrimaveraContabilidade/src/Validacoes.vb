@@ -145,7 +145,7 @@ Friend Class Validacoes
 
                                     Return False
                                 Else
-                                    Registo.AdicionaEntrada(EventLogEntryType.SuccessAudit, CategoriasDeRegisto.TiposDocumentos, "Valida Códigos de Fornecedores", 1)
+                                    Registo.AdicionaEntrada(EventLogEntryType.SuccessAudit, CategoriasDeRegisto.Entidades, "Valida Códigos de Fornecedores", 1)
 
                                     Dim PaisesERPEmFaltaEntidades As String() = Fornecedores.VerificaEntidadesACriarComPaisEmFaltaNoERP
 
@@ -167,7 +167,7 @@ Friend Class Validacoes
                                                 Return False
                                             End If
                                         Else
-                                            Registo.AdicionaEntrada(EventLogEntryType.SuccessAudit, CategoriasDeRegisto.Entidades, "Valida NIFs de Clientes", 1)
+                                            Registo.AdicionaEntrada(EventLogEntryType.SuccessAudit, CategoriasDeRegisto.Entidades, "Valida NIFs de Fornecedores", 1)
                                         End If
                                     End If
                                 End If

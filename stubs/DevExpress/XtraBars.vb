@@ -168,29 +168,12 @@ Namespace XtraBars
         Public ReadOnly Property DataBindings As ControlBindingsCollection Implements IBindableComponent.DataBindings
             Get
                 If _DataBindings Is Nothing Then
-                    _DataBindings = New LigacoesBarItem(Me)
+                    _DataBindings = New ControlBindingsCollection(Me)
                     Utils.SeguirFonte(_DataBindings)
                 End If
                 Return _DataBindings
             End Get
         End Property
-    End Class
-
-    ''' <summary>
-    ''' The bindings of a BarItem. Mono's Binding puts DBNull into Caption when the source is Nothing;
-    ''' as in .NET, the caption gets "" instead.
-    ''' </summary>
-    Friend Class LigacoesBarItem
-        Inherits ControlBindingsCollection
-
-        Public Sub New(Item As IBindableComponent)
-            MyBase.New(Item)
-        End Sub
-
-        Protected Overrides Sub AddCore(dataBinding As Binding)
-            If dataBinding.PropertyName = "Caption" AndAlso dataBinding.NullValue Is Nothing Then dataBinding.NullValue = ""
-            MyBase.AddCore(dataBinding)
-        End Sub
     End Class
 
     Public Class BarButtonItem
@@ -231,6 +214,9 @@ Namespace XtraBars
                 Return _EditValue
             End Get
             Set(value As Object)
+                ' Mono's Binding gives DBNull for a source that is Nothing: it stays Nothing, so the
+                ' binding does not write DBNull back into a source of text.
+                If IsDBNull(value) Then value = Nothing
                 If Equals(value, _EditValue) Then Return
                 _EditValue = value
                 AtualizarLigacoes()
