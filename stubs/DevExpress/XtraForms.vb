@@ -91,7 +91,8 @@ Namespace XtraSplashScreen
             If _Aberto IsNot Nothing Then Throw New InvalidOperationException("A splash form is already shown.")
             _Aberto = CType(Activator.CreateInstance(SplashFormType), Form)
             _Aberto.Show()
-            _Aberto.Refresh()
+            ' Handles the window's first events, so it is painted before the caller goes on working.
+            Application.DoEvents()
         End Sub
 
         Public Shared Sub CloseForm()
