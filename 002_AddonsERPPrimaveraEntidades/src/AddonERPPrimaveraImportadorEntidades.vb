@@ -92,10 +92,10 @@ Public Class AddonERPPrimaveraImportadorEntidades
             Dim Lic As New Licenciamento.Licenciamento(Me.GetType.Assembly, BSO.Licenca.Utilizador)
             ' If the licence is not activated, the licence dialog gets one chance to activate it;
             ' otherwise the caller gets Nothing.
-            If Lic.Estado <> EstadoLicencaEnum.Activado Then
+            If Lic.Estado <> EstadoLicencaEnum.Ok Then
                 Lic.MostarLicenciamento()
 
-                If Lic.Estado <> EstadoLicencaEnum.Activado Then
+                If Lic.Estado <> EstadoLicencaEnum.Ok Then
                     Return Nothing
                 End If
             End If
@@ -131,10 +131,10 @@ Public Class AddonERPPrimaveraImportadorEntidades
         Try
             'Verificar se está licenciado
             Dim Lic As New Licenciamento.Licenciamento(Me.GetType.Assembly, BSO.Licenca.Utilizador)
-            If Lic.Estado <> EstadoLicencaEnum.Activado Then
+            If Lic.Estado <> EstadoLicencaEnum.Ok Then
                 Lic.MostarLicenciamento()
 
-                If Lic.Estado <> EstadoLicencaEnum.Activado Then
+                If Lic.Estado <> EstadoLicencaEnum.Ok Then
                     Return Nothing
                 End If
             End If

@@ -103,6 +103,10 @@ Friend Class IDCompras
 
     End Function
 
+    Protected Overrides Function ObterObjectoCabecalho(Linha As DataRow) As Object
+        Return NovoCabecalho(Linha, "C")
+    End Function
+
     Protected Overrides Function ObterObjectoLinha(Linha As DataRow, Cabecalho As Object) As Object
         Try
 

@@ -238,7 +238,7 @@ Friend Class IDContabilidade
 
             Dim Aviso As String = ""
 
-            Dim ListaTesteChaves = Util.TextoSeparadoPorTabsParaDicionaryOfArrayOfString(My.Computer.Clipboard.GetText)
+            Dim ListaTesteChaves = Partilhado.Util.TextoSeparadoPorTabsParaDicionaryOfArrayOfString(My.Computer.Clipboard.GetText)
             ' Keys are checked before the table and cache are cleared, so a rejected paste leaves
             ' the current grid unchanged.
             If Not VerificaChavesEmLinhasTexto(ListaTesteChaves, Aviso) Then
@@ -299,7 +299,7 @@ Friend Class IDContabilidade
 
 
                         Dim linhaobj As CblBELinhaDocGeral = ObterObjectoLinha(Linha, Doc)
-                        If IsNothing(LinhaDocumento) Then
+                        If IsNothing(linhaobj) Then
                             Return False
                         End If
 

@@ -193,7 +193,7 @@ Class IDContabilidadeCompras
 
                         Dim Linha = CType(ObterObjectoLinha(LinhaTabela, Cabecalho), CblBELinhaDocGeral)
 
-                        If IsNothing(LinhaDocumento) Then
+                        If IsNothing(Linha) Then
                             Return False
                         End If
 

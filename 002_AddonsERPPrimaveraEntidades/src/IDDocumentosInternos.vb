@@ -98,6 +98,10 @@ Friend Class IDDocumentosInternos
 
     End Function
 
+    Protected Overrides Function ObterObjectoCabecalho(Linha As DataRow) As Object
+        Return NovoCabecalho(Linha, "N")
+    End Function
+
     Protected Overrides Function ObterObjectoLinha(Linha As DataRow, Cabecalho As Object) As Object
         Try
 

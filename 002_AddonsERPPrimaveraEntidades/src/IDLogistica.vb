@@ -92,7 +92,7 @@ Partial Friend MustInherit Class IDLogistica
     Public Overrides Function Colar(Optional IgnorarErros As Boolean = False) As Boolean
         Try
             Dim Erros As String = ""
-            Dim LinhasTexto As List(Of Dictionary(Of String, String)) = Util.TextoSeparadoPorTabsParaDicionaryOfArrayOfString(My.Computer.Clipboard.GetText())
+            Dim LinhasTexto As List(Of Dictionary(Of String, String)) = Partilhado.Util.TextoSeparadoPorTabsParaDicionaryOfArrayOfString(My.Computer.Clipboard.GetText())
             If Not VerificaChavesEmLinhasTexto(LinhasTexto, Erros) Then
                 MsgBox(Erros, MsgBoxStyle.Critical)
                 Return False

@@ -106,6 +106,10 @@ Friend Class IDPendentes
     ' MANIPULAÇÃO DO OBJECTO DE LINHA
     ' ***********************************************************************
 
+    Protected Overrides Function ObterObjectoCabecalho(Linha As DataRow) As Object
+        Return NovoCabecalho(Linha, "M")
+    End Function
+
     Protected Overrides Function ObterObjectoLinha(Linha As DataRow, Cabecalho As Object) As Object
         Try
 

@@ -101,6 +101,10 @@ Friend Class IDVendas
 
     End Function
 
+    Protected Overrides Function ObterObjectoCabecalho(Linha As DataRow) As Object
+        Return NovoCabecalho(Linha, "V")
+    End Function
+
     Protected Overrides Function ObterObjectoLinha(Linha As DataRow, Cabecalho As Object) As Object
         Try
 

@@ -108,7 +108,7 @@ Partial Friend Class IEDiarios
                 Dim Cancel As Boolean
                 RaiseProgresso(i + 1, Lista.Count, Cancel)
                 ' Rows added before cancelling are not removed here.
-                If Cancel = True Then Return False
+                If Cancel = False Then Return False
                 ' Each tuple carries the three key values, passed in the same order ObterObjecto
                 ' uses for Ano, Diario and TipoLancamento.
                 Dim Obj = Me.Gestor.Edita(itm.Item1, itm.Item2, itm.Item3)

@@ -41,6 +41,14 @@ Friend Class IEFuncionariosOutrosMovimentosDescontos
         End Try
     End Sub
 
+    Protected Overrides Sub ValidoInterno(Objecto As Object, Linha As DataRow, ByRef Erros As String, ByRef Avisos As String)
+        Try
+            Me.Gestor.ValidaActualizacao(Objecto, Erros)
+        Catch ex As Exception
+            Erros = ex.Message
+        End Try
+    End Sub
+
     Public Function Lista() As List(Of Tuple(Of String, String))
         ' Called without arguments, unlike the employee list. Item1 is used as the employee
         ' and Item2 as the deduction.

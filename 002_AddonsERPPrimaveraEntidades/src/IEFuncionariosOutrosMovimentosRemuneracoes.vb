@@ -6,7 +6,7 @@ Imports Interop.IRhpBS900
 ''' pay item, and the start and end year and period.
 ''' </summary>
 Friend Class IEFuncionariosOutrosMovimentosRemuneracoes
-    Inherits Partilhado.ImportadorEntidade
+    Inherits ImportadorEntidade
 
     Public Sub New(ByVal ERP As Interop.ErpBS900.ErpBS, ByVal SMO As Microsoft.SqlServer.Management.Smo.Server)
         MyBase.New(ERP, SMO)

@@ -4,7 +4,7 @@ Imports Interop.RhpBE900
 ''' Imports employees' payment methods, identified by a single ID column.
 ''' </summary>
 Friend Class IEFuncionariosPagamentos
-    Inherits Partilhado.ImportadorEntidade
+    Inherits ImportadorEntidade
 
     Public Sub New(ByVal ERP As Interop.ErpBS900.ErpBS, ByVal SMO As Microsoft.SqlServer.Management.Smo.Server)
         MyBase.New(ERP, SMO)

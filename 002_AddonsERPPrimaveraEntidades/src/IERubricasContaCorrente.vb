@@ -3,7 +3,7 @@
 ''' column.
 ''' </summary>
 Friend Class IERubricasContaCorrente
-    Inherits Partilhado.ImportadorEntidade
+    Inherits ImportadorEntidade
 
     Public Sub New(ByVal ERP As Interop.ErpBS900.ErpBS, ByVal SMO As Microsoft.SqlServer.Management.Smo.Server)
         MyBase.New(ERP, SMO)

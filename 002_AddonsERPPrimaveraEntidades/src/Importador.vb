@@ -181,7 +181,7 @@ Friend MustInherit Class Importador
         End Get
     End Property
     ''' <summary>Nome do módulo do Primavera (CONTAB, PLANOS, VENDAS, FIN)</summary>
-    Public Sub RegistarNomePai(Nome() As String)
+    Public Sub RegistarNomePai(ParamArray Nome() As String)
         ' {"CONTAB", "PLANOS"} gives "CONTAB|PLANOS".
         _NomePai = Join(Nome, "|")
     End Sub
@@ -435,7 +435,7 @@ Friend MustInherit Class Importador
     ''' Se no objecto o campo não existir então não é considerado, 
     ''' Se o objecto for CDU usa a propriedade Objecto.CamposUtil.Item(NomeCampo).Valor
     ''' Se o objecto for combo usa o Dicionario Chaves com a chave com o valor da propriedade</summary>
-    Protected Function HidratarDataRowAPartirObjecto(ByVal DataRow As DataRow, ByVal Objecto As Object, ByRef Erros As String, Prefixo As String) As Boolean
+    Protected Function HidratarDataRowAPartirObjecto(ByVal DataRow As DataRow, ByVal Objecto As Object, ByRef Erros As String, Optional Prefixo As String = "") As Boolean
         Try
             For Each Coluna As DataColumn In DataRow.Table.Columns
                 'procura coluna correspondente
@@ -451,7 +451,7 @@ Friend MustInherit Class Importador
                                 DataRow(ColunaDef.Nome) = Objecto.CamposUtil.Item(ColunaDef.NomePropriedade).Valor
                             ElseIf Not ColunaDef.EExtra AndAlso Not ColunaDef.EOculta Then
                                 If ColunaDef.ECombo Then
-                                    Dim ValorPropriedade As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase, Nothing, Objecto, Nothing)
+                                    Dim ValorPropriedade As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, Objecto, Nothing)
                                     If IsNothing(ValorPropriedade) Then
                                         DataRow(ColunaDef.Nome) = ""
                                     ElseIf ColunaDef.Combo.DicionarioChaves.ContainsKey(ValorPropriedade) Then
@@ -463,7 +463,7 @@ Friend MustInherit Class Importador
                                     ' Virtual and hidden columns are never read from the object,
                                     ' so they keep the values set elsewhere or their column
                                     ' default.
-                                    Dim Valor As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase, Nothing, Objecto, Nothing)
+                                    Dim Valor As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, Objecto, Nothing)
                                     If DataRow.Table.Columns(ColunaDef.Nome).DataType = GetType(Date) Then
                                         ' DataNula on the object is the ERP's empty date and
                                         ' becomes DBNull in the grid.
@@ -489,7 +489,7 @@ Friend MustInherit Class Importador
             Return False
         End Try
     End Function
-    Protected Function ObterPropriedadesDiferentesEntreObjectoEDataRow(ByVal Objecto As Object, ByVal DataRow As DataRow, ByVal Erros As String, Prefixo As String) As String()
+    Protected Function ObterPropriedadesDiferentesEntreObjectoEDataRow(ByVal Objecto As Object, ByVal DataRow As DataRow, ByVal Erros As String, Optional Prefixo As String = "") As String()
         Try
             Dim Diferentes As New List(Of String)
             For Each Coluna As DataColumn In DataRow.Table.Columns
@@ -504,7 +504,7 @@ Friend MustInherit Class Importador
                             End If
                         ElseIf Not .EOculta Then
                             If .ECombo Then
-                                Dim ValorPropriedade As Object = Objecto.GetType.InvokeMember(.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase, Nothing, Objecto, Nothing)
+                                Dim ValorPropriedade As Object = Objecto.GetType.InvokeMember(.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, Objecto, Nothing)
                                 Dim OutroValorPropriedade As Object = IIf(IsDBNull(DataRow(.Nome)), Nothing, DataRow(.Nome))
                                 ' Flags the combo as different when the cell holds an unknown
                                 ' code, when the object holds an unknown key, or when the code
@@ -513,7 +513,7 @@ Friend MustInherit Class Importador
                                     Diferentes.Add(.Nome)
                                 End If
                             Else
-                                Dim ValorPropriedadeA As Object = Objecto.GetType.InvokeMember(Colunas(Coluna.ColumnName).NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase, Nothing, Objecto, Nothing)
+                                Dim ValorPropriedadeA As Object = Objecto.GetType.InvokeMember(Colunas(Coluna.ColumnName).NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, Objecto, Nothing)
                                 Dim ValorPropriedadeB As Object = IIf(IsDBNull(DataRow(.Nome)), Nothing, DataRow(.Nome))
                                 ValorPropriedadeB = IIf(IsNothing(ValorPropriedadeB), "", ValorPropriedadeB)
                                 ValorPropriedadeA = IIf(IsNothing(ValorPropriedadeA), "", ValorPropriedadeA)
@@ -543,7 +543,7 @@ Friend MustInherit Class Importador
     ''' Se DbNull ou Nothing passa Nothing
     ''' Se o objecto for CDU usa a propriedade Objecto.CamposUtil.Item(NomeCampo).Valor
     ''' Se o objecto for combo usa o Dicionario Codigos com a chave com o valor da DataRow</summary>
-    Protected Function HidratarObjectoAPartirDeDataRow(ByRef Objecto As Object, ByRef DataRow As DataRow, ByRef Erros As String, Prefixo As String) As Boolean
+    Protected Function HidratarObjectoAPartirDeDataRow(ByRef Objecto As Object, ByRef DataRow As DataRow, ByRef Erros As String, Optional Prefixo As String = "") As Boolean
         Try
             ' There is no prefix filter and no check that the property exists. A missing property
             ' throws, the function returns False, and any properties already set stay changed.
@@ -567,9 +567,9 @@ Friend MustInherit Class Importador
                                 ' current type: 0 for numbers, DataNula for dates, Nothing if the
                                 ' property is Nothing, otherwise "".
                                 If IsNothing(Valor) Then
-                                    Dim Prop As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase, Nothing, Objecto, Nothing)
+                                    Dim Prop As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, Objecto, Nothing)
                                     If IsNumeric(Prop) Then
-                                        Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.SetProperty, Nothing, Objecto, New [Object]() {0})
+                                        Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.SetProperty, Nothing, Objecto, New [Object]() {CTypeDynamic(0, Prop.GetType)})
                                     ElseIf IsDate(Prop) Then
                                         Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.SetProperty, Nothing, Objecto, New [Object]() {DataNula})
                                     ElseIf IsNothing(Prop) Then
@@ -591,7 +591,7 @@ Friend MustInherit Class Importador
             Return False
         End Try
     End Function
-    Protected Function HidratarDataRowAPartirDeDicionario(ByRef DataRow As DataRow, ByRef Dicionario As Dictionary(Of String, String), ByRef Erros As String, Prefixo As String) As Boolean
+    Protected Function HidratarDataRowAPartirDeDicionario(ByRef DataRow As DataRow, ByRef Dicionario As Dictionary(Of String, String), ByRef Erros As String, Optional Prefixo As String = "") As Boolean
         Try
             For Each Chave As String In Dicionario.Keys
                 'procura coluna correspondente
@@ -635,7 +635,7 @@ Friend MustInherit Class Importador
                                     Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.SetProperty, Nothing, Objecto, New [Object]() {ColunaDef.Combo.DicionarioCodigos(Dicionario(Chave).ToString)})
                                 End If
                             Else
-                                Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.SetProperty, Nothing, Objecto, New [Object]() {Dicionario(Chave)})
+                                Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.SetProperty, Nothing, Objecto, New [Object]() {CTypeDynamic(Dicionario(Chave), Objecto.GetType.GetProperty(ColunaDef.NomePropriedade).PropertyType)})
                             End If
                         End If
                     End If
@@ -796,6 +796,30 @@ Friend MustInherit Class Importador
                         Me.Colunas(Prefixo & .Name).ValorPorDefeito = Nothing
                         Me.Colunas(Prefixo & .Name).NomeObjecto = Objecto.GetType.Name
                     End If
+                End With
+            Next
+
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds a Coluna for each user field (CDU_) of Def, as EnumerarPropriedadesObjecto does for the
+    ''' object's properties. The hydration methods read and write these through CamposUtil.
+    ''' </summary>
+    Public Sub EnumerarCamposCamposUtilizador(Def As Interop.StdBE900.StdBEDefCamposUtil, Optional Prefixo As String = "")
+        Try
+            For i As Integer = 1 To Def.NumItens
+                With Def.Item(i)
+                    If Not Me.Colunas.Keys.Contains(Prefixo & .Nome) Then
+                        Me.Colunas.Add(Prefixo & .Nome, New Coluna(Prefixo & .Nome, .Tipo, Nothing, 0, ""))
+                    End If
+                    Me.Colunas(Prefixo & .Nome).Prefixo = Prefixo
+                    Me.Colunas(Prefixo & .Nome).Nome = Prefixo & .Nome
+                    Me.Colunas(Prefixo & .Nome).TipoDados = .Tipo
+                    Me.Colunas(Prefixo & .Nome).ValorPorDefeito = Nothing
+                    Me.Colunas(Prefixo & .Nome).NomeObjecto = Def.GetType.Name
                 End With
             Next
 

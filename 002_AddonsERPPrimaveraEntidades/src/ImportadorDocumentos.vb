@@ -69,7 +69,7 @@ Friend MustInherit Class ImportadorDocumentos
         End Get
     End Property
 
-    Public Sub RegistarColunaChaveDocumento(ByVal Colunas() As String)
+    Public Sub RegistarColunaChaveDocumento(ByVal ParamArray Colunas() As String)
         For Each Coluna As String In Colunas
             RegistarColunaChaveDocumento(Coluna)
         Next

@@ -438,7 +438,7 @@ Friend MustInherit Class ImportadorEntidade
                     End If
                     Linha("Estado_") = EnumEstado.Erro
                     Linha("Mensagem_") = Erros & (IIf(Avisos.Length > 0, "; " & Avisos, ""))
-                    Return True
+                    Return False
                 End If
             End If
         Catch ex As Exception
@@ -470,7 +470,7 @@ Friend MustInherit Class ImportadorEntidade
                         Return False
                     End If
                 End If
-                RaiseProgresso(i, Tabela.Rows.Count, Continua)
+                RaiseProgresso(i, Linhas.Length, Continua)
                 If Not Continua Then
                     If TipoTransacao = TipoTransacaoEnum.TodasEntidades Or TipoTransacao = TipoTransacaoEnum.Simulação Then
                         DirectCast(Erp, _ErpBS).DesfazTransaccao()
@@ -554,7 +554,7 @@ Friend MustInherit Class ImportadorEntidade
 
     Public Overrides Function Colar(Optional IgnorarErros As Boolean = False) As Boolean
         Try
-            Dim LinhasExcel = Util.TextoSeparadoPorTabsParaDicionaryOfArrayOfString(My.Computer.Clipboard.GetText)
+            Dim LinhasExcel = Partilhado.Util.TextoSeparadoPorTabsParaDicionaryOfArrayOfString(My.Computer.Clipboard.GetText)
             ' An empty clipboard leaves the current rows in place. The table is cleared only when
             ' there is something to paste.
             If LinhasExcel.Count >= 1 Then

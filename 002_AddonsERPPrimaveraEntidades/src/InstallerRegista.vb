@@ -40,7 +40,7 @@ Imports System.Runtime.InteropServices
     ''' </summary>
     Private Sub InstallerRegista_AfterInstall(ByVal sender As Object, ByVal e As System.Configuration.Install.InstallEventArgs) Handles Me.AfterInstall
         Try
-            If Not New RegistrationServices _
+            If Not New RegistrationServices() _
             .RegisterAssembly(Me.GetType.Assembly, System.Runtime.InteropServices.AssemblyRegistrationFlags.SetCodeBase) Then
                 ' On False the user gets the equivalent manual RegAsm command, including the type
                 ' library.
@@ -62,7 +62,7 @@ Imports System.Runtime.InteropServices
     ''' </summary>
     Private Sub InstallerRegista_BeforeUninstall(ByVal sender As Object, ByVal e As System.Configuration.Install.InstallEventArgs) Handles Me.BeforeUninstall
         Try
-            If Not New RegistrationServices _
+            If Not New RegistrationServices() _
             .UnregisterAssembly(Me.GetType.Assembly) Then
                 MsgBox("Não foi possível desregistar dll " & Me.GetType.Assembly.GetName.Name _
                  & ", por favor utilize o Regasm.exe " & vbCrLf &
