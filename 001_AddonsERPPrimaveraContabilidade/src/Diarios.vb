@@ -190,15 +190,15 @@ Friend Class Diarios
     End Function
 
     ''' <summary>
-    ''' Returns True only when every target journal has at most one rule, so True means no sharing.
-    ''' It also returns False when an error is logged.
+    ''' Returns True when a target journal has more than one rule. It also returns False when an
+    ''' error is logged.
     ''' </summary>
     Public Function ExistemMultiplosJournalsParaUmDiario() As Boolean
         Try
             Dim ResultadoGroup = (From r As DataSetERP.RegrasDiarioRow In DataSetERP.RegrasDiario.Rows
                                   Group By Diario = r.Diario Into Journals = Group)
             Dim Result = (From r In ResultadoGroup
-                          Select New With {r.Diario, r.Journals}).Where(Function(c) c.Journals.Count > 1).Count() = 0
+                          Select New With {r.Diario, r.Journals}).Where(Function(c) c.Journals.Count > 1).Count() > 0
 
             Return Result
         Catch ex As Exception

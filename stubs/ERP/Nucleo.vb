@@ -33,7 +33,8 @@
 ' beside this assembly (the sample company DEMO ships there). A change is saved at once, or at
 ' TerminaTransaccao inside a transaction; DesfazTransaccao undoes it.
 '
-' CONSULTA: SELECT [DISTINCT] col, [col], t.col or * FROM [table] [WHERE condition]. The condition
+' CONSULTA: SELECT [DISTINCT] col, [col], t.col or * FROM [table] [INNER JOIN table ON a.col = b.col]
+' [WHERE condition]. The condition
 ' is evaluated by DataTable.Select (=, <>, <, >, AND, OR, NOT, LIKE, IN, 'text', numbers). Table and
 ' column names are case-blind and text compares case-blind, as in the ERP's database. A column the
 ' table lacks reads as DBNull.
@@ -51,7 +52,7 @@ Namespace Nucleo
         Private pEmTransaccao As Boolean
 
         Private Shared ReadOnly ExpressaoSelect As New Regex(
-            "^\s*SELECT\s+(?<distinct>DISTINCT\s+)?(?<colunas>.+?)\s+FROM\s+(?<tabela>(?:\[[^\]]+\]|[^\s\[\];,]+)+)\s*(?:WHERE\s+(?<condicao>.+?))?\s*;?\s*$",
+            "^\s*SELECT\s+(?<distinct>DISTINCT\s+)?(?<colunas>.+?)\s+FROM\s+(?<tabela>(?:\[[^\]]+\]|[^\s\[\];,]+)+)(?:\s+INNER\s+JOIN\s+(?<juncao>\S+)\s+ON\s+(?<esquerda>\S+)\s*=\s*(?<direita>\S+))?\s*(?:WHERE\s+(?<condicao>.+?))?\s*;?\s*$",
             RegexOptions.IgnoreCase Or RegexOptions.Singleline)
 
         ''' <summary>Folder of the company files.</summary>
@@ -137,6 +138,7 @@ Namespace Nucleo
             If Not Partes.Success Then Throw New NotSupportedException("Consulta não suportada: " & Sql)
 
             Dim Origem As DataTable = Tabela(NomeSimples(Partes.Groups("tabela").Value))
+            If Partes.Groups("juncao").Success Then Origem = Juntar(Origem, Tabela(NomeSimples(Partes.Groups("juncao").Value)), NomeSimples(Partes.Groups("esquerda").Value), NomeSimples(Partes.Groups("direita").Value))
             Dim Nomes As New List(Of String)
             For Each Parte As String In Regex.Split(Partes.Groups("colunas").Value, ",(?![^\[]*\])")
                 Dim Nome As String = NomeSimples(Parte)
@@ -171,6 +173,26 @@ Namespace Nucleo
             End If
 
             If Partes.Groups("distinct").Success Then Resultado = New DataView(Resultado).ToTable(True, Nomes.ToArray)
+            Return Resultado
+        End Function
+
+        ''' <summary>
+        ''' The rows of an INNER JOIN on one equality: each pair of rows whose columns match, with the first
+        ''' table's columns and then the second's that the first lacks.
+        ''' </summary>
+        Private Shared Function Juntar(Primeira As DataTable, Segunda As DataTable, Esquerda As String, Direita As String) As DataTable
+            If Primeira Is Nothing OrElse Segunda Is Nothing Then Return Nothing
+            Dim Resultado As DataTable = Primeira.Clone()
+            Dim Novas = (From C As DataColumn In Segunda.Columns Where Not Resultado.Columns.Contains(C.ColumnName) Select C).ToList()
+            For Each C As DataColumn In Novas
+                Resultado.Columns.Add(C.ColumnName, C.DataType)
+            Next
+            For Each A As DataRow In Primeira.Rows
+                For Each B As DataRow In Segunda.Rows
+                    If Not Igual(A(Esquerda), B(Direita)) Then Continue For
+                    Resultado.Rows.Add(A.ItemArray.Concat(From C In Novas Select B(C)).ToArray())
+                Next
+            Next
             Return Resultado
         End Function
 

@@ -122,6 +122,7 @@ Public Class ImportadorTests
     <InlineData("Exercicio", "O Exercício selecionado 2023  é diferente do FiscalYear no SAF-T(PT) 2024")>
     <InlineData("Conta", "Existem Contas de Movimento no GeneralLedger do SAFT-PT que não foram atribuídas a Contas do ERP")>
     <InlineData("Balanco", "Existem movimentos não Balanceados, Débito - Crédito é diferente de 0!")>
+    <InlineData("Partilhado", "Para poder utilizar um Diário de destino para mais que um Diário de Origem (JournalID) active a opção renumerar movimentos (caso contrário poderia existir sobreposição de Movimentos)")>
     <InlineData("Colisao", "Existem movimentos cuja a numeração se sobprõe a movimentos no ERP Primavera!")>
     Public Sub ValidacaoQueFalhaParaAImportacao(Caso As String, Erro As String)
         Dim Erp = NovaEmpresa()
@@ -137,6 +138,9 @@ Public Class ImportadorTests
                 Motor.PlanoContas.AplicarRegras()
             Case "Balanco"
                 Motor.DataSetSAFTPT.Transaction.FindByTransactionID("2024-01-15 VND 1").GetLineRows()(1).CreditAmount += 10
+            Case "Partilhado"
+                ' VND and CMP both go to journal 1.
+                Motor.OpcaoRenumerarMovimentos = False
             Case "Colisao"
                 ' Journal 2 of DEMO already has entry 1, and so has VND 1.
                 Motor.Regras.Limpar(Regras.TipoRegrasEnum.Diarios)
