@@ -18,7 +18,7 @@ Partial Friend Class ImportadorInterface
     ''' Null is stored as an empty string so Contains and Replace never see Nothing. An unchanged
     ''' value raises no PropertyChanged, unlike the other setters, which always notify.
     ''' </summary>
-    Private _RegraEntidadeDe As String
+    Private _RegraEntidadeDe As String = ""
     '
     ' Valor: descrição que está a ser procurada no sistema PRIMAVERA
     '
@@ -61,7 +61,7 @@ Partial Friend Class ImportadorInterface
             NotifyPropertyChanged("Mensagem")
         End Set
     End Property
-    Private _RegraEntidadePara As String
+    Private _RegraEntidadePara As String = ""
 
     '
     ' Valor: descrição para a qual a string de pesquisa vai ser alterada caso efetue um match
