@@ -510,9 +510,9 @@ Friend MustInherit Class ImportadorEntidade
                 i += 1
             Next
 
-            ' The batch transaction opens only after every row has been validated, so a validation
-            ' failure returns before any ERP write and needs no rollback.
-            If TipoTransacao = TipoTransacaoEnum.TodasEntidades Or TipoTransacao = TipoTransacaoEnum.Simulação Then
+            ' The batch transaction opens only after every row has been validated, and only to
+            ' write, so a validation failure returns before any ERP write and needs no rollback.
+            If Not ValidarApenas And (TipoTransacao = TipoTransacaoEnum.TodasEntidades Or TipoTransacao = TipoTransacaoEnum.Simulação) Then
                 DirectCast(Erp, _ErpBS).IniciaTransaccao()
             End If
             i = 1

@@ -97,6 +97,50 @@ Module Util
             MsgBox(ex.ToString)
         End Try
     End Sub
+    ''' <summary>
+    ''' Shows an importer's rows (Vista) in a grid: a column a field, with the table's captions;
+    ''' columns marked EOculta hidden, a combo column edited by its codes, the state by its name
+    ''' and, with the message, read-only.
+    ''' </summary>
+    Friend Sub VincularGrelha(ByVal Grelha As GridView, ByVal Vista As DataView, ByVal Colunas As Dictionary(Of String, Coluna))
+        ' With no columns, the grid makes one for each field of the new rows.
+        Grelha.GridControl.DataSource = Nothing
+        Grelha.Columns.Clear()
+        Grelha.GridControl.DataSource = Vista
+        For Each Coluna As DevExpress.XtraGrid.Columns.GridColumn In Grelha.Columns
+            Coluna.Caption = Vista.Table.Columns(Coluna.FieldName).Caption
+            If Colunas.ContainsKey(Coluna.FieldName) Then
+                Coluna.Visible = Not Colunas(Coluna.FieldName).EOculta
+                If Colunas(Coluna.FieldName).ECombo Then
+                    Dim Codigos As New DevExpress.XtraEditors.Repository.RepositoryItemComboBox
+                    Codigos.Items.AddRange(Colunas(Coluna.FieldName).Combo.DicionarioCodigos.Keys.ToArray)
+                    Coluna.ColumnEdit = Codigos
+                End If
+            Else
+                Coluna.OptionsColumn.AllowEdit = False
+            End If
+        Next
+        Dim Estados As New DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+        For Each Estado As Importador.EnumEstado In [Enum].GetValues(GetType(Importador.EnumEstado))
+            Estados.Items.Add(New DevExpress.XtraEditors.Controls.ImageComboBoxItem(Estado.ToString, CInt(Estado), -1))
+        Next
+        Grelha.Columns.ColumnByFieldName(_estado).ColumnEdit = Estados
+    End Sub
+    ''' <summary>
+    ''' Colours a cell by the state of its row: green to insert, yellow to update, red in error.
+    ''' </summary>
+    Friend Sub PintarEstado(ByVal Grelha As GridView, ByVal e As DevExpress.XtraGrid.Views.Base.RowCellCustomDrawEventArgs)
+        Dim Linha As DataRow = Grelha.GetDataRow(e.RowHandle)
+        If IsNothing(Linha) OrElse IsDBNull(Linha(_estado)) Then Exit Sub
+        Select Case CType(Linha(_estado), Importador.EnumEstado)
+            Case Importador.EnumEstado.Insere
+                e.Appearance.BackColor = Drawing.Color.PaleGreen
+            Case Importador.EnumEstado.Atualiza
+                e.Appearance.BackColor = Drawing.Color.LightYellow
+            Case Importador.EnumEstado.Erro
+                e.Appearance.BackColor = Drawing.Color.LightPink
+        End Select
+    End Sub
     <Runtime.InteropServices.ComVisible(False)>
     Public Function CurrentDomain_AssemblyResolve(sender As Object, args As ResolveEventArgs) As Reflection.Assembly
         Dim sAssInfo = ""

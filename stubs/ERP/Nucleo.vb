@@ -229,6 +229,13 @@ Namespace Nucleo
     Public Class ObjectoBE
         Public Property EmModoEdicao As Boolean
         Public ReadOnly Property CamposUtil As New StdBE900.StdBECamposUtil
+
+        ''' <summary>Text properties start as "", as the ERP's objects have no null text.</summary>
+        Public Sub New()
+            For Each P As PropertyInfo In Me.GetType().GetProperties()
+                If P.PropertyType Is GetType(String) AndAlso P.CanWrite AndAlso P.GetIndexParameters().Length = 0 Then P.SetValue(Me, "")
+            Next
+        End Sub
     End Class
 
     ''' <summary>A business object's list of lines, indexed from 1.</summary>
@@ -563,7 +570,9 @@ Namespace Nucleo
             Return Resultado.OrderBy(Function(L) If(L.Table.Columns.Contains("NumLinha") AndAlso Not IsDBNull(L("NumLinha")), CInt(L("NumLinha")), 0)).ToList()
         End Function
 
+        ''' <summary>The document with its lines; Nothing when there is no such document.</summary>
         Public Overrides Function Edita(ParamArray Chaves() As Object) As TCabecalho
+            If Not Existe(Chaves) Then Return Nothing
             Dim Documento As TCabecalho = MyBase.Edita(Chaves)
             For Each Linha As DataRow In LinhasDocumento(ValoresChave(Documento))
                 Dim Objecto As New TLinha

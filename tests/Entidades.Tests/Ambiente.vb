@@ -11,7 +11,7 @@ Imports Microsoft.SqlServer.Management.Smo
 ''' <summary>
 ''' A copy of the sample company in a temporary folder, opened as the ERP opens it, with the SMO
 ''' connection the add-on makes from it. Tests run on an STA thread, as the clipboard needs; a
-''' message box that comes up is closed at once and fails the test.
+''' message box (any window but the add-on's two) that comes up is closed at once and fails the test.
 ''' </summary>
 Friend Class Ambiente
     Implements IDisposable
@@ -55,6 +55,8 @@ Friend Class Ambiente
                 AddHandler Relogio.Tick,
                     Sub()
                         For Each Janela As Form In Application.OpenForms.Cast(Of Form).ToList()
+                            ' The add-on's windows under test stay open.
+                            If TypeOf Janela Is FormImportadorEntidades OrElse TypeOf Janela Is FormImportadorDocumentos Then Continue For
                             Dim Texto = Janela.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                             Mensagens.Add(If(Texto Is Nothing, Janela.Text, CStr(Texto.GetValue(Janela))))
                             Janela.Close()

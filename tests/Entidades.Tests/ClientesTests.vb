@@ -166,6 +166,17 @@ Public Class ClientesTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ObterDoERPDiff_DepoisDeImportar_NenhumaLinhaAlterada()
+        Ambiente.Executar(
+            Sub(A)
+                Dim I As IEClientes = Colado(A, "Cliente" & vbTab & "Nome", "C009" & vbTab & "Cliente Novo")
+                Assert.True(I.ProcessarAtualizacao(False))
+                Assert.True(I.ObterDoERPDiff())
+                Assert.Empty(I.DiffLinhasAlteradas)
+            End Sub)
+    End Sub
+
 End Class
 
 ''' <summary>The journals importer (IEDiarios): its load from the ERP.</summary>

@@ -48,6 +48,8 @@ Public Class VendasTests
                 Assert.Equal({"A001", "A002"}, I.Tabela.Rows.Cast(Of DataRow).Select(Function(L) CStr(L("L_Artigo"))))
                 Assert.All(I.Tabela.Rows.Cast(Of DataRow), Sub(L) Assert.Equal("C001", L("C_Entidade")))
                 Assert.Equal(10.0, I.Tabela.Rows(0)("L_Quantidade"))
+                Assert.True(I.ObterDoERP("FA", "A", 99))
+                Assert.Empty(I.Tabela.Rows)
             End Sub)
     End Sub
 
