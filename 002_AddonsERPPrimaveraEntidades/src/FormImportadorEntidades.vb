@@ -59,6 +59,7 @@ Friend Class FormImportadorEntidades
             Next
             Nos.Add(Partes.Last).Tag = Item
         Next
+        UCAjudaColunasPrincipal.GridViewPrincipal = GridViewPrincipal
         MostrarDocumentacao()
     End Sub
 
@@ -74,7 +75,6 @@ Friend Class FormImportadorEntidades
         VincularGrelha(GridViewPrincipal, ImportadorAtual.Tabela.DefaultView, ImportadorAtual.Colunas)
         ' The comparison shows only the ERP's rows that are new or changed (see Comparar).
         VincularGrelha(GridViewDiff, New DataView(ImportadorAtual.TabelaDiff, _estado & " <> " & CInt(Importador.EnumEstado.Ok), "", DataViewRowState.CurrentRows), ImportadorAtual.Colunas)
-        UCAjudaColunasPrincipal.GridViewPrincipal = GridViewPrincipal
         UCAjudaColunasPrincipal.Colunas = ImportadorAtual.Colunas
         XtraTabControlGrelhas.SelectedTabPage = XtraTabPageDados
         Text = "Importador de Entidades - " & e.Node.FullPath
