@@ -420,7 +420,7 @@ Namespace XtraGrid.Views.Grid
 
         ''' <summary>The columns in the order they are shown: the visible ones by VisibleIndex, then the hidden ones.</summary>
         Private Function OrdemDesejada() As List(Of GridColumn)
-            Return (From c In Columns Order By If(c.Visible, 0, 1), If(c.OrdemPedida < 0, Integer.MaxValue, c.OrdemPedida)).ToList
+            Return VisibleColumns.Concat(From c In Columns Where Not c.Visible).ToList
         End Function
 
         ''' <summary>Shows or hides the grid's columns; a change of order builds them again.</summary>
@@ -580,7 +580,7 @@ Namespace XtraGrid.Views.Grid
         ''' <summary>The visible columns, in the order they are shown.</summary>
         Public ReadOnly Property VisibleColumns As ReadOnlyCollection(Of GridColumn)
             Get
-                Return (From c In Columns Where c.Visible Order By If(c.OrdemPedida < 0, Integer.MaxValue, c.OrdemPedida)).ToList.AsReadOnly
+                Return (From c In Columns Where c.Visible Order By c.OrdemPedida).ToList.AsReadOnly
             End Get
         End Property
 
@@ -652,12 +652,13 @@ Namespace XtraGrid.Views.Grid
         Private Sub Grelha_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
             Dim Coluna = ColunaDe(e.ColumnIndex)
             If Coluna Is Nothing OrElse Not IsDataRow(e.RowIndex) Then Return
-            Dim Valor = If(EUnbound(Coluna), GetRowCellValue(e.RowIndex, Coluna), e.Value)
+            Dim Unbound = EUnbound(Coluna)
+            Dim Valor = If(Unbound, GetRowCellValue(e.RowIndex, Coluna), e.Value)
             If TypeOf _Grelha.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
                 e.Value = Not (Valor Is Nothing OrElse IsDBNull(Valor)) AndAlso CBool(Valor)
                 ' An unbound check box keeps its value in the cell too: Mono draws and toggles the cell's value.
                 Dim Celula = _Grelha.Rows(e.RowIndex).Cells(e.ColumnIndex)
-                If EUnbound(Coluna) AndAlso Not Equals(Celula.Value, e.Value) Then
+                If Unbound AndAlso Not Equals(Celula.Value, e.Value) Then
                     _AFormatar = True
                     Celula.Value = e.Value
                     _AFormatar = False

@@ -1,5 +1,6 @@
 ' Stand-in for DevExpress.Utils, DevExpress.Data and DevExpress.LookAndFeel (DevExpress WinForms):
 ' the enums, formats, appearance and image collection the project's files use, over Windows Forms.
+Imports System.Collections.ObjectModel
 Imports System.Globalization
 Imports System.IO
 
@@ -223,6 +224,16 @@ Namespace LookAndFeel
 End Namespace
 
 Namespace Utils
+
+    ''' <summary>A collection of the stand-in's, with AddRange as the designers call it.</summary>
+    Public Class Coleccao(Of T)
+        Inherits Collection(Of T)
+        Public Sub AddRange(Itens As T())
+            For Each Elemento In Itens
+                Add(Elemento)
+            Next
+        End Sub
+    End Class
 
     ''' <summary>
     ''' Makes the bindings of a stand-in control or item follow their data source's PropertyChanged

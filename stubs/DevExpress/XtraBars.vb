@@ -323,12 +323,7 @@ Namespace XtraBars
     End Class
 
     Public Class BarItemCollection
-        Inherits Collection(Of BarItem)
-        Public Sub AddRange(Itens As BarItem())
-            For Each Elemento In Itens
-                Add(Elemento)
-            Next
-        End Sub
+        Inherits Utils.Coleccao(Of BarItem)
     End Class
 
 End Namespace
@@ -403,7 +398,6 @@ Namespace XtraBars.Ribbon
                     MyBase.Items.Add(Grupo.Separador)
                     For Each Ligacao In Grupo.ItemLinks
                         MyBase.Items.Add(Ligacao.ItemMostrado)
-                        Ligacao.Atualizar()
                     Next
                     Grupo.Atualizar()
                 Next
@@ -436,17 +430,11 @@ Namespace XtraBars.Ribbon
     End Class
 
     Public Class RibbonPageCollection
-        Inherits Collection(Of RibbonPage)
+        Inherits Utils.Coleccao(Of RibbonPage)
         Private ReadOnly Ribbon As RibbonControl
 
         Friend Sub New(Ribbon As RibbonControl)
             Me.Ribbon = Ribbon
-        End Sub
-
-        Public Sub AddRange(Paginas As RibbonPage())
-            For Each Pagina In Paginas
-                Add(Pagina)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As RibbonPage)
@@ -513,17 +501,11 @@ Namespace XtraBars.Ribbon
     End Class
 
     Public Class RibbonPageGroupCollection
-        Inherits Collection(Of RibbonPageGroup)
+        Inherits Utils.Coleccao(Of RibbonPageGroup)
         Private ReadOnly Pagina As RibbonPage
 
         Friend Sub New(Pagina As RibbonPage)
             Me.Pagina = Pagina
-        End Sub
-
-        Public Sub AddRange(Grupos As RibbonPageGroup())
-            For Each Grupo In Grupos
-                Add(Grupo)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As RibbonPageGroup)

@@ -411,12 +411,7 @@ Namespace XtraEditors.Repository
     End Class
 
     Public Class RepositoryItemCollection
-        Inherits Collection(Of RepositoryItem)
-        Public Sub AddRange(Itens As RepositoryItem())
-            For Each Elemento In Itens
-                Add(Elemento)
-            Next
-        End Sub
+        Inherits Utils.Coleccao(Of RepositoryItem)
     End Class
 
 End Namespace
@@ -475,12 +470,7 @@ Namespace XtraEditors.Controls
     End Class
 
     Public Class EditorButtonCollection
-        Inherits Collection(Of EditorButton)
-        Public Sub AddRange(Botoes As EditorButton())
-            For Each Botao In Botoes
-                Add(Botao)
-            Next
-        End Sub
+        Inherits Utils.Coleccao(Of EditorButton)
     End Class
 
     Public Delegate Sub ButtonPressedEventHandler(sender As Object, e As ButtonPressedEventArgs)
@@ -512,13 +502,7 @@ Namespace XtraEditors.Controls
     End Class
 
     Public Class ImageComboBoxItemCollection
-        Inherits Collection(Of ImageComboBoxItem)
-
-        Public Sub AddRange(Itens As ImageComboBoxItem())
-            For Each Elemento In Itens
-                Add(Elemento)
-            Next
-        End Sub
+        Inherits Utils.Coleccao(Of ImageComboBoxItem)
 
         ''' <summary>The item holding Value; numbers and enums match by their numeric value.</summary>
         Public Function GetItem(Value As Object) As ImageComboBoxItem

@@ -433,18 +433,12 @@ Namespace XtraGrid.Columns
     End Class
 
     Public Class GridColumnSummaryItemCollection
-        Inherits Collection(Of GridSummaryItem)
+        Inherits Utils.Coleccao(Of GridSummaryItem)
 
         Private ReadOnly Coluna As GridColumn
 
         Friend Sub New(Coluna As GridColumn)
             Me.Coluna = Coluna
-        End Sub
-
-        Public Sub AddRange(Itens As GridSummaryItem())
-            For Each Elemento In Itens
-                Add(Elemento)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As GridSummaryItem)
