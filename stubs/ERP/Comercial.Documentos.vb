@@ -198,6 +198,11 @@ Namespace IGcpBS900
             Return Valido
         End Function
 
+        ''' <summary>The two texts after Avisos, which the callers leave empty, are not used.</summary>
+        Public Overloads Sub Actualiza(Documento As TCabecalho, ByRef Avisos As String, Texto1 As String, Texto2 As String)
+            Actualiza(Documento, Avisos)
+        End Sub
+
         Public Overrides Sub Actualiza(Documento As TCabecalho, Optional ByRef Avisos As String = "")
             MyBase.Actualiza(Documento, Avisos)
             Dim Serie As GcpBE900.GcpBESerie = Erp.Comercial.Series.Edita(Modulo, Valor(Documento, "Tipodoc"), Valor(Documento, "Serie"))
@@ -224,11 +229,6 @@ Namespace IGcpBS900
             MyBase.New(Erp, "V", "CabecDoc", "LinhasDoc", "Filial", "Tipodoc", "Serie", "NumDoc")
         End Sub
 
-        ''' <summary>The two texts after Avisos, which the callers leave empty, are not used.</summary>
-        Public Overloads Sub Actualiza(Documento As GcpBE900.GcpBEDocumentoVenda, ByRef Avisos As String, Texto1 As String, Texto2 As String)
-            Actualiza(Documento, Avisos)
-        End Sub
-
         ''' <summary>Valid as a document of the type TabVenda, which must be its own.</summary>
         Public Overloads Function ValidaActualizacao(Documento As GcpBE900.GcpBEDocumentoVenda, TabVenda As GcpBE900.GcpBETabVenda, Serie As Object, ByRef Erros As String, ByRef Avisos As String) As Boolean
             If TabVenda Is Nothing OrElse Not Nucleo.Empresa.Igual(TabVenda.Documento, Documento.Tipodoc) Then
@@ -248,11 +248,6 @@ Namespace IGcpBS900
 
         Public Sub New(Erp As ErpBS900.ErpBS)
             MyBase.New(Erp, "C", "CabecCompras", "LinhasCompras", "Filial", "Tipodoc", "Serie", "NumDoc")
-        End Sub
-
-        ''' <summary>The two texts after Avisos, which the callers leave empty, are not used.</summary>
-        Public Overloads Sub Actualiza(Documento As GcpBE900.GcpBEDocumentoCompra, ByRef Avisos As String, Texto1 As String, Texto2 As String)
-            Actualiza(Documento, Avisos)
         End Sub
 
         ''' <summary>Valid as a document of the type TabCompra, which must be its own.</summary>
@@ -307,11 +302,6 @@ Namespace IGcpBS900
         Public Overloads Function Edita(Filial As Object, Modulo As Object, Tipodoc As Object, Serie As Object, NumDocInt As Object, Numero1 As Object, Numero2 As Object) As GcpBE900.GcpBEPendente
             Return Edita(New Object() {Filial, Tipodoc, Serie, NumDocInt})
         End Function
-
-        ''' <summary>The two texts after Avisos, which the callers leave empty, are not used.</summary>
-        Public Overloads Sub Actualiza(Documento As GcpBE900.GcpBEPendente, ByRef Avisos As String, Texto1 As String, Texto2 As String)
-            Actualiza(Documento, Avisos)
-        End Sub
 
         ''' <summary>A pending document without an internal number gets the next one.</summary>
         Protected Overrides Sub Numera(Documento As GcpBE900.GcpBEPendente)

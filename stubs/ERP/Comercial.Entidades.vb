@@ -784,19 +784,19 @@ Namespace IGcpBS900
     ''' C purchases, N internal, S stock, B treasury, M current accounts.</summary>
     Public Class IGcpBSSeries
 
-        Private ReadOnly pErp As ErpBS900.ErpBS
         Private ReadOnly pModulos As New Dictionary(Of String, SeriesDoModulo)(StringComparer.OrdinalIgnoreCase)
-        Private Shared ReadOnly Tabelas As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
-            {"V", "SeriesVendas"}, {"C", "SeriesCompras"}, {"N", "SeriesInternos"},
-            {"S", "SeriesStocks"}, {"B", "SeriesTesouraria"}, {"M", "SeriesCCT"}}
 
         Public Sub New(Erp As ErpBS900.ErpBS)
-            pErp = Erp
+            pModulos("V") = New SeriesDoModulo(Erp, "SeriesVendas")
+            pModulos("C") = New SeriesDoModulo(Erp, "SeriesCompras")
+            pModulos("N") = New SeriesDoModulo(Erp, "SeriesInternos")
+            pModulos("S") = New SeriesDoModulo(Erp, "SeriesStocks")
+            pModulos("B") = New SeriesDoModulo(Erp, "SeriesTesouraria")
+            pModulos("M") = New SeriesDoModulo(Erp, "SeriesCCT")
         End Sub
 
         Private Function DoModulo(Modulo As String) As SeriesDoModulo
-            If Not Tabelas.ContainsKey(Modulo) Then Throw New ArgumentException("O módulo " & Modulo & " não tem séries.")
-            If Not pModulos.ContainsKey(Modulo) Then pModulos(Modulo) = New SeriesDoModulo(pErp, Tabelas(Modulo))
+            If Not pModulos.ContainsKey(Modulo) Then Throw New ArgumentException("O módulo " & Modulo & " não tem séries.")
             Return pModulos(Modulo)
         End Function
 

@@ -191,11 +191,8 @@ Namespace ICblBS900
         Private Shared ReadOnly ChavesNumeradores As String() = {"Ano", "Diario", "TipoLancamento"}
 
         ''' <summary>The journal with its counters of Ano and TipoLancamento (0 while it has none).</summary>
-        Public Function Edita(Ano As Object, Diario As Object, TipoLancamento As Object) As CblBE900.CblBEDiario
-            Dim Encontrados As List(Of DataRow) = Linhas({Diario})
-            If Encontrados.Count = 0 Then Throw New InvalidOperationException(NaoExiste({Diario}))
-            Dim Resultado As New CblBE900.CblBEDiario
-            LerObjecto(Encontrados(0), Resultado)
+        Public Overloads Function Edita(Ano As Object, Diario As Object, TipoLancamento As Object) As CblBE900.CblBEDiario
+            Dim Resultado As CblBE900.CblBEDiario = MyBase.Edita(Diario)
             Resultado.Ano = CShort(Ano)
             Resultado.TipoLancamento = CStr(TipoLancamento)
             For Each Contadores As DataRow In Procura(Empresa.Tabela("NumeradoresDiarios"), ChavesNumeradores, {Ano, Diario, TipoLancamento})
@@ -207,7 +204,7 @@ Namespace ICblBS900
             Return Resultado
         End Function
 
-        Public Function ValidaActualizacao(Diario As CblBE900.CblBEDiario, ByRef Erros As String, Optional ByRef Avisos As String = "") As Boolean
+        Public Overrides Function ValidaActualizacao(Diario As CblBE900.CblBEDiario, ByRef Erros As String, Optional ByRef Avisos As String = "") As Boolean
             If Vazio(Diario.Diario) OrElse Diario.Ano = 0 OrElse Vazio(Diario.TipoLancamento) Then
                 Erros &= NomeTabela & ": o diário, o ano e o tipo de lançamento são obrigatórios." & vbCrLf
                 Return False
@@ -215,17 +212,16 @@ Namespace ICblBS900
             Return True
         End Function
 
-        Public Sub Actualiza(Diario As CblBE900.CblBEDiario, Optional ByRef Avisos As String = "")
-            Dim Erros As String = ""
-            If Not ValidaActualizacao(Diario, Erros) Then Throw New InvalidOperationException(Erros)
+        ''' <summary>Writes the journal's description and its counters, without saving.</summary>
+        Protected Overrides Function Gravar(Diario As CblBE900.CblBEDiario) As DataRow
             Dim Linha As DataRow = Registo(Tabela(True), {"Diario"}, {Diario.Diario})
             Escrever(Linha, "Descricao", Diario.Descricao, GetType(String))
-            Linha = Registo(Empresa.Tabela("NumeradoresDiarios", True), ChavesNumeradores, {Diario.Ano, Diario.Diario, Diario.TipoLancamento})
+            Dim Contadores As DataRow = Registo(Empresa.Tabela("NumeradoresDiarios", True), ChavesNumeradores, {Diario.Ano, Diario.Diario, Diario.TipoLancamento})
             For i As Integer = 0 To 15
-                Escrever(Linha, "Numerador" & i.ToString("00"), Diario.Numerador(i), GetType(Integer))
+                Escrever(Contadores, "Numerador" & i.ToString("00"), Diario.Numerador(i), GetType(Integer))
             Next
-            Empresa.Gravar()
-        End Sub
+            Return Linha
+        End Function
 
         ''' <summary>Removes the journal and its counters.</summary>
         Public Overrides Sub Remove(ParamArray Chaves() As Object)
@@ -242,17 +238,14 @@ Namespace ICblBS900
 
         Private Shared ReadOnly ChavesNumeradores As String() = {"Documento", "Ano", "TipoLancamento"}
 
-        Public Function Edita(Ano As Object, Documento As Object, TipoLancamento As Object) As CblBE900.CblBETipoDocumento
-            Dim Encontrados As List(Of DataRow) = Linhas({Documento})
-            If Encontrados.Count = 0 Then Throw New InvalidOperationException(NaoExiste({Documento}))
-            Dim Resultado As New CblBE900.CblBETipoDocumento
-            LerObjecto(Encontrados(0), Resultado)
+        Public Overloads Function Edita(Ano As Object, Documento As Object, TipoLancamento As Object) As CblBE900.CblBETipoDocumento
+            Dim Resultado As CblBE900.CblBETipoDocumento = MyBase.Edita(Documento)
             Resultado.Ano = CShort(Ano)
             Resultado.TipoLancamento = CStr(TipoLancamento)
             Return Resultado
         End Function
 
-        Public Function ValidaActualizacao(Tipo As CblBE900.CblBETipoDocumento, ByRef Erros As String, Optional ByRef Avisos As String = "") As Boolean
+        Public Overrides Function ValidaActualizacao(Tipo As CblBE900.CblBETipoDocumento, ByRef Erros As String, Optional ByRef Avisos As String = "") As Boolean
             If Vazio(Tipo.Documento) OrElse Tipo.Ano = 0 OrElse Vazio(Tipo.TipoLancamento) Then
                 Erros &= NomeTabela & ": o documento, o ano e o tipo de lançamento são obrigatórios." & vbCrLf
                 Return False
@@ -260,13 +253,13 @@ Namespace ICblBS900
             Return True
         End Function
 
-        Public Sub Actualiza(Tipo As CblBE900.CblBETipoDocumento, Optional ByRef Avisos As String = "")
-            Dim Erros As String = ""
-            If Not ValidaActualizacao(Tipo, Erros) Then Throw New InvalidOperationException(Erros)
-            Escrever(Registo(Tabela(True), {"Documento"}, {Tipo.Documento}), "Descricao", Tipo.Descricao, GetType(String))
+        ''' <summary>Writes the type's description and its numbering, without saving.</summary>
+        Protected Overrides Function Gravar(Tipo As CblBE900.CblBETipoDocumento) As DataRow
+            Dim Linha As DataRow = Registo(Tabela(True), {"Documento"}, {Tipo.Documento})
+            Escrever(Linha, "Descricao", Tipo.Descricao, GetType(String))
             Registo(Empresa.Tabela("NumeradoresDocumentosCBL", True), ChavesNumeradores, {Tipo.Documento, Tipo.Ano, Tipo.TipoLancamento})
-            Empresa.Gravar()
-        End Sub
+            Return Linha
+        End Function
 
         ''' <summary>Removes the document type and its numbering.</summary>
         Public Overrides Sub Remove(ParamArray Chaves() As Object)

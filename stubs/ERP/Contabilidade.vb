@@ -77,7 +77,7 @@ Namespace ICblBS900
     End Class
 
     Public Class ICblBSDiarios
-        Inherits Nucleo.GestorTabela
+        Inherits Nucleo.Gestor(Of CblBE900.CblBEDiario)
 
         Public Sub New(Erp As ErpBS900.ErpBS)
             MyBase.New(Erp, "Diarios", "Diario")
@@ -89,7 +89,7 @@ Namespace ICblBS900
     End Class
 
     Public Class ICblBSTiposDocumento
-        Inherits Nucleo.GestorTabela
+        Inherits Nucleo.Gestor(Of CblBE900.CblBETipoDocumento)
 
         Public Sub New(Erp As ErpBS900.ErpBS)
             MyBase.New(Erp, "DocumentosCBL", "Documento")

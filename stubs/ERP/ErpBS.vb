@@ -99,7 +99,7 @@ Namespace ErpBS900
         End Function
 
         Public Sub ActualizaValorAtributo(Tabela As String, CamposChave As StdBE900.StdBECamposChave, Atributo As String, Valor As Object)
-            Nucleo.GestorTabela.Escrever(ProcuraExistente(Tabela, CamposChave), Atributo, Valor, If(Valor Is Nothing, GetType(String), Valor.GetType()))
+            Nucleo.GestorTabela.Escrever(ProcuraExistente(Tabela, CamposChave), Atributo, Valor)
             pErp.Empresa.Gravar()
         End Sub
 
@@ -108,7 +108,7 @@ Namespace ErpBS900
             Dim Destino As DataTable = pErp.Empresa.Tabela(Tabela, True)
             Dim Linha As DataRow = Destino.NewRow()
             For Each Campo As StdBE900.StdBECampo In Registo.Campos
-                Nucleo.GestorTabela.Escrever(Linha, Campo.Nome, Campo.Valor, If(Campo.Valor Is Nothing, GetType(String), Campo.Valor.GetType()))
+                Nucleo.GestorTabela.Escrever(Linha, Campo.Nome, Campo.Valor)
             Next
             Destino.Rows.Add(Linha)
             pErp.Empresa.Gravar()

@@ -74,7 +74,7 @@ Namespace Nucleo
 
         Public Sub New(Codigo As String)
             Me.Codigo = Codigo
-            Ficheiro = Path.Combine(Pasta, Codigo & ".xml")
+            Ficheiro = FicheiroDe(Codigo)
             If Not File.Exists(Ficheiro) Then
                 Throw New FileNotFoundException("A empresa " & Codigo & " não existe em " & Pasta, Ficheiro)
             End If
@@ -82,6 +82,11 @@ Namespace Nucleo
             Dados.ReadXml(Ficheiro, XmlReadMode.ReadSchema)
             Dados.AcceptChanges()
         End Sub
+
+        ''' <summary>The file of a company in Pasta.</summary>
+        Public Shared Function FicheiroDe(Codigo As String) As String
+            Return Path.Combine(Pasta, Codigo & ".xml")
+        End Function
 
         Public ReadOnly Property EmTransaccao As Boolean
             Get
@@ -341,7 +346,7 @@ Namespace Nucleo
             If Encontradas.Count > 0 Then Return Encontradas(0)
             Dim Linha As DataRow = Tabela.NewRow()
             For i As Integer = 0 To Chaves.Length - 1
-                Escrever(Linha, Colunas(i), Chaves(i), If(Chaves(i) Is Nothing, GetType(String), Chaves(i).GetType()))
+                Escrever(Linha, Colunas(i), Chaves(i))
             Next
             Tabela.Rows.Add(Linha)
             Return Linha
@@ -449,13 +454,15 @@ Namespace Nucleo
             Next
             If TypeOf Objecto Is ObjectoBE Then
                 For Each Campo As StdBE900.StdBECampo In DirectCast(Objecto, ObjectoBE).CamposUtil
-                    Escrever(Linha, Campo.Nome, Campo.Valor, If(Campo.Valor Is Nothing, GetType(String), Campo.Valor.GetType()))
+                    Escrever(Linha, Campo.Nome, Campo.Valor)
                 Next
             End If
         End Sub
 
-        ''' <summary>Sets one field of a row, adding its column when missing; Nothing text is "".</summary>
-        Public Shared Sub Escrever(Linha As DataRow, Nome As String, Valor As Object, Tipo As Type)
+        ''' <summary>Sets one field of a row, adding its column (of Tipo, else of the value's type, text
+        ''' for Nothing) when missing; Nothing text is "".</summary>
+        Public Shared Sub Escrever(Linha As DataRow, Nome As String, Valor As Object, Optional Tipo As Type = Nothing)
+            If Tipo Is Nothing Then Tipo = If(Valor Is Nothing, GetType(String), Valor.GetType())
             Dim C As DataColumn = Empresa.Coluna(Linha.Table, Nome, Tipo)
             If Valor Is Nothing AndAlso C.DataType Is GetType(String) Then Valor = ""
             Linha(C) = If(Empresa.Converter(Valor, C.DataType), DBNull.Value)
@@ -502,7 +509,6 @@ Namespace Nucleo
             Empresa.Gravar()
         End Sub
 
-        ''' <summary>Writes the object into its row without saving; returns the row.</summary>
         ''' <summary>A column the ERP fills with a new GUID when an object has none (e.g. ID).</summary>
         Protected Property ColunaID As String
 
@@ -510,7 +516,8 @@ Namespace Nucleo
         ''' (name, key column).</summary>
         Protected ReadOnly Property Sinonimos As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
-        Protected Function Gravar(Objecto As T) As DataRow
+        ''' <summary>Writes the object into its row without saving; returns the row.</summary>
+        Protected Overridable Function Gravar(Objecto As T) As DataRow
             If ColunaID IsNot Nothing AndAlso Vazio(Valor(Objecto, ColunaID)) Then
                 Objecto.GetType().GetProperty(ColunaID).SetValue(Objecto, Guid.NewGuid().ToString("B").ToUpperInvariant())
             End If
@@ -588,9 +595,12 @@ Namespace Nucleo
 
         Public Overrides Sub Actualiza(Documento As TCabecalho, Optional ByRef Avisos As String = "")
             Numera(Documento)
-            Dim Erros As String = ""
-            If Not ValidaActualizacao(Documento, Erros, Avisos) Then Throw New InvalidOperationException(Erros)
-            Gravar(Documento)
+            MyBase.Actualiza(Documento, Avisos)
+        End Sub
+
+        ''' <summary>Writes the header's row and replaces the document's lines, without saving.</summary>
+        Protected Overrides Function Gravar(Documento As TCabecalho) As DataRow
+            Gravar = MyBase.Gravar(Documento)
             Dim Chaves As Object() = ValoresChave(Documento)
             For Each Antiga As DataRow In LinhasDocumento(Chaves)
                 Antiga.Delete()
@@ -602,13 +612,12 @@ Namespace Nucleo
                 Dim Linha As DataRow = Destino.NewRow()
                 EscreverObjecto(Objecto, Linha)
                 For i As Integer = 0 To ColunasChave.Length - 1
-                    Escrever(Linha, ColunasChave(i), Chaves(i), If(Chaves(i) Is Nothing, GetType(String), Chaves(i).GetType()))
+                    Escrever(Linha, ColunasChave(i), Chaves(i))
                 Next
                 Escrever(Linha, "NumLinha", Numero, GetType(Integer))
                 Destino.Rows.Add(Linha)
             Next
-            Empresa.Gravar()
-        End Sub
+        End Function
 
         Public Overrides Sub Remove(ParamArray Chaves() As Object)
             If Not Existe(Chaves) Then Throw New InvalidOperationException(NaoExiste(Chaves))

@@ -15,7 +15,7 @@ Namespace StdPlatBS900
 
         ''' <summary>Opens the platform on a company of the stand-in's store (it must exist).</summary>
         Public Sub AbrePlataformaEmpresa(Empresa As String, Transaccao As StdBE900.StdBETransaccao, ConfApl As StdBSConfApl, TipoPlataforma As Integer, Password As String)
-            If Not IO.File.Exists(IO.Path.Combine(Nucleo.Empresa.Pasta, Empresa & ".xml")) Then
+            If Not IO.File.Exists(Nucleo.Empresa.FicheiroDe(Empresa)) Then
                 Throw New IO.FileNotFoundException("A empresa " & Empresa & " não existe em " & Nucleo.Empresa.Pasta)
             End If
             _Empresa = Empresa

@@ -70,7 +70,7 @@ Namespace Smo
             Get
                 If Not pBases.ContainsKey(Nome) Then
                     If Not Nome.StartsWith("PRI", StringComparison.OrdinalIgnoreCase) OrElse
-                       Not IO.File.Exists(IO.Path.Combine(Interop.Nucleo.Empresa.Pasta, Nome.Substring(3) & ".xml")) Then Return Nothing
+                       Not IO.File.Exists(Interop.Nucleo.Empresa.FicheiroDe(Nome.Substring(3))) Then Return Nothing
                     pBases(Nome) = New Database(Nome, New Interop.Nucleo.Empresa(Nome.Substring(3)))
                 End If
                 Return pBases(Nome)
