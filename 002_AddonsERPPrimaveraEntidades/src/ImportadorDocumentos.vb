@@ -306,8 +306,12 @@ Friend MustInherit Class ImportadorDocumentos
 
                 AtualizaInterno(DocumentoCache, Erros, Avisos)
 
-                ' On success the rows keep the OK state set above.
-                If IsNothing(Erros) OrElse Erros.Length = 0 Then Return True
+                ' On success the rows keep the OK state set above, and in Documento mode the
+                ' document's transaction is committed.
+                If IsNothing(Erros) OrElse Erros.Length = 0 Then
+                    If TipoTransacao = TipoTransacaoEnum.Documento Then ERP.TerminaTransaccao()
+                    Return True
+                End If
 
                 If TipoTransacao = TipoTransacaoEnum.Documento Then
                     ERP.DesfazTransaccao()

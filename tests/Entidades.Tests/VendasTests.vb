@@ -83,6 +83,19 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub Processa_UmaTransacaoPorDocumento_GravaCadaDocumento()
+        Ambiente.Executar(
+            Sub(A)
+                Dim I As IDVendas = Colado(A, Linha("C001", "A001", 3), Linha("C002", "A001", 1))
+                I.TipoTransacao = ImportadorDocumentos.TipoTransacaoEnum.Documento
+                Assert.True(I.Processa(False, False))
+                Dim Motor = A.Abrir()
+                Assert.Equal("C001", Motor.Comercial.Vendas.Edita("000", "FA", "A", 3).Entidade)
+                Assert.Equal("C002", Motor.Comercial.Vendas.Edita("000", "FA", "A", 4).Entidade)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Processa_Simulacao_NaoGrava()
         Ambiente.Executar(
             Sub(A)
