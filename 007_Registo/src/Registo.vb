@@ -55,6 +55,7 @@ Public Class Registo
                     End If
                 Next
             End If
+            pProximoId = If(pLog.IsEmpty, 0, pLog.Keys.Max + 1)
             ' Counters are rebuilt from what remains rather than decremented, so they match the
             ' dictionary after either branch.
             pContadores((EventLogEntryType.Error)) = (From c In pLog.Values
@@ -91,6 +92,12 @@ Public Class Registo
     End Sub
 
     Protected pLog As ConcurrentDictionary(Of Integer, EntradaRegisto) = New ConcurrentDictionary(Of Integer, EntradaRegisto)
+
+    ''' <summary>
+    ''' The Id the next entry gets, one past the highest key held, so it stays free after Limpar
+    ''' leaves gaps. Limpar sets it again from the keys left.
+    ''' </summary>
+    Protected pProximoId As Integer
 
     ''' <summary>
     ''' This is the live dictionary. After Limpar(True) replaces it, a reference taken earlier still
@@ -149,8 +156,8 @@ Public Class Registo
         ' Exceptions are swallowed here, including those thrown by Alterado handlers or by
         ' subclass overrides.
         Try
-            ' The new Id follows the highest one held, so it stays free after Limpar leaves gaps.
-            Dim e As New EntradaRegisto(If(pLog.IsEmpty, 0, pLog.Keys.Max + 1), Tipo, Categoria, Descricao, Detalhe, Codigo)
+            Dim e As New EntradaRegisto(pProximoId, Tipo, Categoria, Descricao, Detalhe, Codigo)
+            pProximoId += 1
             AdicionaEntrada(e)
         Catch ex As Exception
         End Try
