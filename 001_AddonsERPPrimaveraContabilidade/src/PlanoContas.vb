@@ -139,7 +139,9 @@ Class PlanoContas
                 If ParaAdicionar.Where(Function(x) Linha.AccountID.StartsWith(x.AccountID)).Count = 0 Then
                     Dim aViaNovoPara As String = Para
                     Dim Maximo As Double = CDbl(StrDup(mascara.Length, "9"))
-                    Dim Disponivel As Boolean = True
+                    ' True only once a free suffix is found: when an earlier account took the last one
+                    ' the loop below does not run, and the mask is reported as too short.
+                    Dim Disponivel As Boolean = False
 
                     ' Numbering continues from the last suffix used, so each movement account
                     ' takes the next free number.
