@@ -349,8 +349,10 @@ Partial Class ImportadorInterface
         '
         'GridControlInfoSAFTPT
         '
+        Me.GridControlInfoSAFTPT.Location = New System.Drawing.Point(12, 44)
         Me.GridControlInfoSAFTPT.MainView = Me.GridViewInfoSAFTPT
         Me.GridControlInfoSAFTPT.Name = "GridControlInfoSAFTPT"
+        Me.GridControlInfoSAFTPT.Size = New System.Drawing.Size(768, 400)
         Me.GridControlInfoSAFTPT.ViewCollection.AddRange(New DevExpress.XtraGrid.Views.Base.BaseView() {Me.GridViewInfoSAFTPT})
         '
         'GridViewInfoSAFTPT
@@ -1533,11 +1535,6 @@ Partial Class ImportadorInterface
         Me.TextEditFicheiroSAFTPT.Location = New System.Drawing.Point(80, 12)
         Me.TextEditFicheiroSAFTPT.Name = "TextEditFicheiroSAFTPT"
         Me.TextEditFicheiroSAFTPT.Size = New System.Drawing.Size(700, 20)
-        '
-        'GridControlInfoSAFTPT
-        '
-        Me.GridControlInfoSAFTPT.Location = New System.Drawing.Point(12, 44)
-        Me.GridControlInfoSAFTPT.Size = New System.Drawing.Size(768, 400)
         '
         'GroupBoxSAFTPT
         '
