@@ -266,6 +266,10 @@ Partial Friend Class ImportadorInterface
     Motor.OpcaoMesAbertura = ComboBoxEditMesAbertura.EditValue
   End Sub
 
+  Private Sub ComboBoxEditTipoLancamento_EditValueChanged(sender As Object, e As EventArgs) Handles ComboBoxEditTipoLancamento.EditValueChanged
+    Motor.OpcaoTipoLancamento = ComboBoxEditTipoLancamento.EditValue
+  End Sub
+
   ''' <summary>
   ''' Pastes the clipboard rules into the rules table for the active tab, then reapplies the rules
   ''' so the mapped columns reflect them.

@@ -107,11 +107,11 @@ Friend Class Regras
 
     Public Sub Abrir()
         Try
-            Limpar()
             Dim DialogoAbrirConfiguracao As New System.Windows.Forms.OpenFileDialog
             DialogoAbrirConfiguracao.Filter = "Ficheiro XML|*.xml"
             DialogoAbrirConfiguracao.CheckPathExists = True
             If DialogoAbrirConfiguracao.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Limpar()
                 ' The file is read into a separate DataSetERP, and only the six rule tables are
                 ' merged into the live data. Any other tables in the file are ignored.
                 Dim DataSet As New DataSetERP

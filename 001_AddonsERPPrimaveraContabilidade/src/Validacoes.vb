@@ -472,8 +472,9 @@ Friend Class Validacoes
             ' Besides checking DocArchivalNumber, this loop fills Ano, Diario, TipoDocumento,
             ' NumDiario and TipoLancamento on every Transaction row, and ValidaColisaoDocumentos
             ' joins on those columns. So run this before that check, and after ValidaConversoes,
-            ' which confirms every JournalID maps to a diary and a document type. CShort throws
-            ' OverflowException for an exercise above 32767, and the Catch turns that into False.
+            ' which confirms every JournalID maps to a diary and every TransactionType to a document
+            ' type. CShort throws OverflowException for an exercise above 32767, and the Catch turns
+            ' that into False.
             For Each Transaction As SAFTPT.DataSetSAFTPT.TransactionRow In DataSetSAFTPT.Transaction.Rows
                 'Atribui Ano do exercício a transação
                 Transaction.Ano = CShort(Me.Importador.OpcaoExercicioDestino)
@@ -481,8 +482,8 @@ Friend Class Validacoes
                 'Acerta o Diário
                 Transaction.Diario = Diarios.ObterDiario(Transaction.JournalID).Codigo
 
-                'Usa Transaction.JournalID para atribuir o Tipo de Documento
-                Transaction.TipoDocumento = TiposDocumento.ObterTipoDocumento(Transaction.JournalID).Codigo
+                'Usa Transaction.TransactionType para atribuir o Tipo de Documento
+                Transaction.TipoDocumento = TiposDocumento.ObterTipoDocumento(Transaction.TransactionType).Codigo
 
                 'Verifica se o valor presente em DocArchivalNumber é Numérico, se não for tem que ser renumerado para que fique numérico
                 If Regex.Match(Transaction.DocArchivalNumber.Replace(" ", ""), "^[0-9]+$").Success Then

@@ -133,7 +133,7 @@ Public Class Registo
         SaveDlg.ShowDialog()
         ' FileName stays empty when the dialog is cancelled, so nothing is written.
         If SaveDlg.FileName.Length > 0 Then
-            Dim SW As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(SaveDlg.FileName, True)
+            Dim SW As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(SaveDlg.FileName, False)
             SW.AutoFlush = True
             For Each i As Integer In pLog.Keys.OrderBy(Function(k) k)
                 SW.Write(pLog(i).ParaTexto())

@@ -81,7 +81,7 @@ End Module
 
 ''' <summary>
 ''' Answers, while an action runs, the message boxes (with Resposta) and the file dialogs (with
-''' Ficheiro) it opens, as a user would, and keeps the messages shown.
+''' Ficheiro, or Cancel without one) it opens, as a user would, and keeps the messages shown.
 ''' </summary>
 Friend Class Respostas
 
@@ -90,6 +90,7 @@ Friend Class Respostas
     Public Property Ficheiro As String
     Public Property Resposta As DialogResult = DialogResult.Yes
     Public ReadOnly Property Mensagens As New List(Of String)
+    Private ReadOnly Dialogos As New HashSet(Of Form)
 
     Public Function Executar(Of T)(Acao As Func(Of T)) As T
         Using Relogio As New Timer With {.Interval = 50}
@@ -107,9 +108,12 @@ Friend Class Respostas
                     Mensagens.Add(CStr(Janela.GetType.GetField("msgbox_text", Privado).GetValue(Janela)))
                     Janela.DialogResult = Resposta
                 Case "DialogForm"
+                    If Not Dialogos.Add(Janela) Then Continue For
+                    If Ficheiro Is Nothing Then Janela.DialogResult = DialogResult.Cancel : Continue For
                     Dim Dialogo = DirectCast(Janela.GetType.GetField("owner", Privado).GetValue(Janela), FileDialog)
                     DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Privado).GetValue(Dialogo), ComboBox).Text = Ficheiro
-                    GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Privado).Invoke(Dialogo, {Nothing, EventArgs.Empty})
+                    ' Clicked once, after this tick, so that the next ticks answer a message box it opens.
+                    Janela.BeginInvoke(Sub() GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Privado).Invoke(Dialogo, {Nothing, EventArgs.Empty}))
             End Select
         Next
     End Sub

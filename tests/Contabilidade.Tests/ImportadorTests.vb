@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports System.Windows.Forms
 Imports Addons.ERP.Primavera.Contabilidade
 Imports Xunit
@@ -19,6 +20,15 @@ Public Class ImportadorTests
         Assert.Equal({"C001"}, DirectCast(Interface1.GridControlCustomer.DataSource, SAFTPT.DataSetSAFTPT.CustomerDataTable).Select(Function(r) r.CustomerID))
         Assert.Equal(2, DirectCast(Interface1.GridControlJournal.DataSource, DataTable).Rows.Count)
         Assert.Empty(Respostas.Mensagens)
+
+        ' Relatório → Exportar twice to one file, the second time over the first.
+        Dim Relatorio = Path.GetTempFileName
+        Respostas.Ficheiro = Relatorio
+        Respostas.Executar(Function() Exportar(Interface1))
+        Respostas.Executar(Function() Exportar(Interface1))
+        Dim Texto = File.ReadAllText(Relatorio)
+        Assert.Equal(Texto.IndexOf("[Id]: 0" & Environment.NewLine), Texto.LastIndexOf("[Id]: 0" & Environment.NewLine))
+        File.Delete(Relatorio)
     End Sub
 
     <Fact>
@@ -67,6 +77,10 @@ Public Class ImportadorTests
     Public Sub ImportarEscreveContasEntidadesEMovimentosNaEmpresa()
         Dim Erp = NovaEmpresa()
         Dim Motor = ImportadorMapeado(Erp)
+        ' The tipo de lançamento chosen in the Opções tab.
+        Dim Opcoes As New ImportadorInterface
+        GetType(ImportadorInterface).GetProperty("Motor", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(Opcoes, Motor)
+        Opcoes.ComboBoxEditTipoLancamento.EditValue = "001"
         Dim Respostas As New Respostas
 
         Assert.True(Respostas.Executar(Function() Motor.Importar()), String.Join(vbCrLf, Erros(Motor)))
@@ -90,6 +104,7 @@ Public Class ImportadorTests
         ' The five transactions, numbered by the ERP in journal 1, and the opening document.
         Dim Documentos = Linhas(Empresa, "CabecMovCBL", "Ano = 2024 AND Diario = '1'")
         Assert.Equal({1, 2, 3, 4, 5}, Documentos.Select(Function(d) CInt(d("NumDiario"))).OrderBy(Function(n) n))
+        Assert.All(Documentos, Sub(d) Assert.Equal({"LG", "001"}, {CStr(d("Doc")), CStr(d("TipoLancamento"))}))
         Dim Fatura = Documentos.Single(Function(d) CStr(d("NumDoc")) = "2024-01-15 VND 1")
         Dim LinhasFatura = Linhas(Empresa, "Movimentos", "Ano = 2024 AND Diario = '1' AND NumDiario = " & CInt(Fatura("NumDiario")), "NumLinha")
         Assert.Equal({"2111", "7111", "243202"}, LinhasFatura.Select(Function(l) CStr(l("Conta"))))
@@ -193,6 +208,9 @@ Public Class ImportadorTests
         Dim Antes = Motor.Regras.Configuracao.GetXml
 
         Call New Respostas With {.Ficheiro = Ficheiro}.Executar(Function() Guardar(Motor))
+        ' Abrir cancelled keeps the rules.
+        Call New Respostas().Executar(Function() Abrir(Motor))
+        Assert.Equal(Antes, Motor.Regras.Configuracao.GetXml)
         Motor.Regras.Limpar()
         Motor.AplicarRegras()
         Assert.Null(Motor.PlanoContas.ObterAccountID("7111").Conta)
@@ -208,6 +226,11 @@ Public Class ImportadorTests
 
     Private Shared Function Guardar(Motor As Importador) As Boolean
         Motor.Regras.GuardarComo()
+        Return True
+    End Function
+
+    Private Shared Function Exportar(Interface1 As ImportadorInterface) As Boolean
+        Interface1.GuardarRegisto()
         Return True
     End Function
 
