@@ -443,13 +443,12 @@ Friend MustInherit Class Importador
                     Dim ColunaDef As Coluna = Colunas(Coluna.ColumnName)
                     If ColunaDef.Prefixo = Prefixo Then
                         ' GetProperty matches the property name case-sensitively, while
-                        ' InvokeMember below ignores case. A column is filled only when the object
-                        ' exposes the property with the exact casing, and this holds even for CDU
-                        ' columns.
-                        If Not IsNothing(Objecto.GetType.GetProperty(ColunaDef.NomePropriedade)) Then
-                            If ColunaDef.ECDU Then ' Na Coluna esta a indicação que é CDU
-                                DataRow(ColunaDef.Nome) = Objecto.CamposUtil.Item(ColunaDef.NomePropriedade).Valor
-                            ElseIf Not ColunaDef.EExtra AndAlso Not ColunaDef.EOculta Then
+                        ' InvokeMember below ignores case. A column other than CDU is filled only
+                        ' when the object exposes the property with the exact casing.
+                        If ColunaDef.ECDU Then ' Na Coluna esta a indicação que é CDU
+                            DataRow(ColunaDef.Nome) = Objecto.CamposUtil.Item(ColunaDef.NomePropriedade).Valor
+                        ElseIf Not IsNothing(Objecto.GetType.GetProperty(ColunaDef.NomePropriedade)) Then
+                            If Not ColunaDef.EExtra AndAlso Not ColunaDef.EOculta Then
                                 If ColunaDef.ECombo Then
                                     Dim ValorPropriedade As Object = Objecto.GetType.InvokeMember(ColunaDef.NomePropriedade, Reflection.BindingFlags.GetProperty Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public, Nothing, Objecto, Nothing)
                                     If IsNothing(ValorPropriedade) Then
@@ -624,10 +623,10 @@ Friend MustInherit Class Importador
                 'procura coluna correspondente
                 Dim ColunaDef As Coluna = Colunas(Chave)
                 If ColunaDef.Prefixo = Prefixo Then
-                    If Not IsNothing(Objecto.GetType.GetProperty(ColunaDef.NomePropriedade)) AndAlso Not ColunaDef.EOculta Then
-                        If ColunaDef.ECDU Then
-                            Objecto.CamposUtil.Item(ColunaDef.NomePropriedade).Valor = Dicionario.Item(Chave)
-                        ElseIf Not ColunaDef.EGUID Then
+                    If ColunaDef.ECDU AndAlso Not ColunaDef.EOculta Then
+                        Objecto.CamposUtil.Item(ColunaDef.NomePropriedade).Valor = Dicionario.Item(Chave)
+                    ElseIf Not IsNothing(Objecto.GetType.GetProperty(ColunaDef.NomePropriedade)) AndAlso Not ColunaDef.EOculta Then
+                        If Not ColunaDef.EGUID Then
                             If ColunaDef.ECombo Then
                                 ' A code not found in DicionarioCodigos leaves the property
                                 ' unchanged.

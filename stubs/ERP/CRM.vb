@@ -80,6 +80,21 @@ Namespace ICrmBS900
             Next
         End Sub
 
+        ''' <summary>Stores a line in the lines of the contact with its IDContacto, in place of the line
+        ''' with the same IDContacto, TipoEntidade, Entidade and TipoContacto.</summary>
+        Public Overloads Sub Actualiza(Linha As CrmBE900.CrmBELinhaContactoEntidade)
+            Dim Contacto As CrmBE900.CrmBEContacto = Edita(Codigo(Linha.IDContacto))
+            With Contacto.LinhasEntidade
+                For i As Integer = .NumItens To 1 Step -1
+                    With .Edita(i)
+                        If .IDContacto = Linha.IDContacto AndAlso .TipoEntidade = Linha.TipoEntidade AndAlso .Entidade = Linha.Entidade AndAlso .TipoContacto = Linha.TipoContacto Then Contacto.LinhasEntidade.Remove(i)
+                    End With
+                Next
+                .Insere(Linha)
+            End With
+            Actualiza(Contacto)
+        End Sub
+
         Public Function DaDefCamposUtilEntidades() As StdBE900.StdBEDefCamposUtil
             Return DaDefCamposUtilLinhas()
         End Function

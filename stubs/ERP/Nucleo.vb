@@ -460,11 +460,12 @@ Namespace Nucleo
         End Sub
 
         ''' <summary>Sets one field of a row, adding its column (of Tipo, else of the value's type, text
-        ''' for Nothing) when missing; Nothing text is "".</summary>
+        ''' for Nothing) when missing; Nothing is "" for a text property (Tipo String), else null, as
+        ''' a user field (CDU_) left empty.</summary>
         Public Shared Sub Escrever(Linha As DataRow, Nome As String, Valor As Object, Optional Tipo As Type = Nothing)
+            If Valor Is Nothing AndAlso Tipo Is GetType(String) Then Valor = ""
             If Tipo Is Nothing Then Tipo = If(Valor Is Nothing, GetType(String), Valor.GetType())
             Dim C As DataColumn = Empresa.Coluna(Linha.Table, Nome, Tipo)
-            If Valor Is Nothing AndAlso C.DataType Is GetType(String) Then Valor = ""
             Linha(C) = If(Empresa.Converter(Valor, C.DataType), DBNull.Value)
         End Sub
 

@@ -177,6 +177,43 @@ Public Class ClientesTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CamposDeUtilizador_LidosDoERPEMantidosAoColarSemEles()
+        Ambiente.Executar(
+            Sub(A)
+                Dim I As IEClientes = Novo(A)
+                Assert.True(I.ObterDoERP())
+                Assert.Equal("Industria", Linha(I, "C002")("CDU_Segmento"))
+
+                I = Colado(A, "Cliente" & vbTab & "Nome",
+                    "C001" & vbTab & "Outro Nome, Lda.",
+                    "C002" & vbTab & "Cliente Exemplo Dois, S.A.")
+                Assert.Equal(Importador.EnumEstado.Ok, Estado(I, "C002"))
+                Assert.True(I.ProcessarAtualizacao(False))
+                Assert.Equal("Retalho", A.Abrir().Comercial.Clientes.Edita("C001").CamposUtil("CDU_Segmento").Valor)
+            End Sub)
+    End Sub
+
+End Class
+
+''' <summary>The contact lines importer (IELinhasContactoEntidades): a pasted line is saved.</summary>
+Public Class LinhasContactoEntidadesTests
+
+    <Fact>
+    Public Sub ProcessarAtualizacao_GravaALinhaNoContacto()
+        Ambiente.Executar(
+            Sub(A)
+                A.Erp.CRM.Contactos.Actualiza(New Interop.CrmBE900.CrmBEContacto With {.Contacto = "CT01", .Nome = "Ana Exemplo"})
+                Dim I As New IELinhasContactoEntidades(A.Erp, A.SMO)
+                Assert.True(I.Inicializar())
+                A.Copiar("IDContacto" & vbTab & "TipoEntidade" & vbTab & "Entidade" & vbTab & "TipoContacto", "CT01" & vbTab & "C" & vbTab & "C001" & vbTab & "COM")
+                Assert.True(I.Colar())
+                Assert.True(I.ProcessarAtualizacao(False))
+                Dim Gravada = A.Abrir().CRM.Contactos.Edita("CT01").LinhasEntidade.Single()
+                Assert.Equal({"C", "C001", "COM"}, {Gravada.TipoEntidade, Gravada.Entidade, Gravada.TipoContacto})
+            End Sub)
+    End Sub
+
 End Class
 
 ''' <summary>The journals importer (IEDiarios): its load from the ERP.</summary>
