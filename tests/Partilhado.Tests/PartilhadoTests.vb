@@ -87,7 +87,8 @@ Public Class PartilhadoTests
         Assert.Equal("00", New Parametros(AbreEmpresa()).ObterParametro("ConfigBalancaPosto" & Plataforma.UtilAPIs.DaNomeComputador()))
     End Sub
 
-    <Fact(Skip:="Mono's System.IO.Ports cannot open a pseudo-terminal as a serial port: it sets DTR and RTS with TIOCMGET/TIOCMSET, which Linux refuses on a pty (ENOTTY), so BalancaBarbal gets an IOException here.")>
+    ''' <summary>Over a socat pty pair, with the serial-line stand-in (stubs/LinhaSerie) preloaded.</summary>
+    <Fact>
     Public Sub ObterPesoBalancaConfiguradaLeOPesoDaBalanca()
         Dim Ligacao As String = Path.Combine(Pasta, "balanca-erp")
         Dim Dispositivo As String = Path.Combine(Pasta, "balanca-dispositivo")
