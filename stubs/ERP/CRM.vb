@@ -84,14 +84,11 @@ Namespace ICrmBS900
         ''' with the same IDContacto, TipoEntidade, Entidade and TipoContacto.</summary>
         Public Overloads Sub Actualiza(Linha As CrmBE900.CrmBELinhaContactoEntidade)
             Dim Contacto As CrmBE900.CrmBEContacto = Edita(Codigo(Linha.IDContacto))
-            With Contacto.LinhasEntidade
-                For i As Integer = .NumItens To 1 Step -1
-                    With .Edita(i)
-                        If .IDContacto = Linha.IDContacto AndAlso .TipoEntidade = Linha.TipoEntidade AndAlso .Entidade = Linha.Entidade AndAlso .TipoContacto = Linha.TipoContacto Then Contacto.LinhasEntidade.Remove(i)
-                    End With
-                Next
-                .Insere(Linha)
-            End With
+            For i As Integer = Contacto.LinhasEntidade.NumItens To 1 Step -1
+                Dim Outra As CrmBE900.CrmBELinhaContactoEntidade = Contacto.LinhasEntidade.Edita(i)
+                If Outra.IDContacto = Linha.IDContacto AndAlso Outra.TipoEntidade = Linha.TipoEntidade AndAlso Outra.Entidade = Linha.Entidade AndAlso Outra.TipoContacto = Linha.TipoContacto Then Contacto.LinhasEntidade.Remove(i)
+            Next
+            Contacto.LinhasEntidade.Insere(Linha)
             Actualiza(Contacto)
         End Sub
 
