@@ -116,11 +116,13 @@ Friend Class Diarios
                         If (Importador.OpcaoRenumerarMovimentos Or DataSetERP.RegrasDiario.Where(Function(x) x.Diario = Para).Count = 0) Then
                             If (IsNothing(DataSetSAFTPT.Journal.FindByJournalID(JournalID))) Then
                                 ' On False, rows already added for earlier IDs in De stay in
-                                ' RegrasDiario, because AplicarRegras only runs after the whole
-                                ' list.
+                                ' RegrasDiario, so AplicarRegras runs first to keep the caches
+                                ' in step with them.
+                                AplicarRegras()
                                 Return False
                             End If
                             If (IsNothing(DataSetERP.Diario.FindByDiario(Para))) Then
+                                AplicarRegras()
                                 Return False
                             End If
 
@@ -128,6 +130,7 @@ Friend Class Diarios
                         Else
                             If (Not Importador.OpcaoRenumerarMovimentos And DataSetERP.RegrasDiario.Where(Function(x) x.Diario = Para).Count <> 0) Then
                                 MsgBox(Diarios.Mensagem01, MsgBoxStyle.Information, "Importador de SAFT-PT de Contabilidade")
+                                AplicarRegras()
                                 Return False
                             End If
                         End If
