@@ -241,7 +241,9 @@ Friend Class Fornecedores
                     Dim CodigoProposto As String = ProporCodigoViaMascara(SupplierRow, Mascara)
                     'Verificar se é possível renumerar/criar
                     If CodigoProposto.Length > 0 AndAlso Not DicionarioCodigo2EntidadeID.ContainsKey(CodigoProposto) Then
-                        AdicionarRegra(SupplierRow.SupplierID, CodigoProposto)
+                        If Not AdicionarRegra(SupplierRow.SupplierID, CodigoProposto) Then
+                            ListaDeErros.Add(SupplierRow.SupplierID)
+                        End If
                     Else
                         ListaDeErros.Add(SupplierRow.SupplierID)
                     End If
