@@ -196,6 +196,8 @@ Partial Friend Class ImportadorInterface
         GridControlTransactionType.BeginUpdate()
         GridControlGeneralLedger.BeginUpdate()
         GridControlPlanoContas.BeginUpdate()
+        GridControlCustomer.BeginUpdate()
+        GridControlSupplier.BeginUpdate()
     End Sub
 
     Protected Sub GridEndUpdate()
@@ -236,6 +238,7 @@ Partial Friend Class ImportadorInterface
         Catch ex As Exception
             Motor.Registo.AdicionaEntrada(Util.CategoriasDeRegisto.Importador, ex, 1)
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Importador de SAFT-PT de Contabilidade")
+            GridEndUpdate()
         End Try
     End Sub
 
