@@ -162,9 +162,9 @@ Partial Friend Class MotorGcp900
             ' a 60-character text with its last such space at position 45, Morada1 gets characters
             ' 0 to 44 and Morada2 gets the remaining 15, starting with that space.
             If Texto.Length > 50 Then
-                If Texto.Substring(0, 50) = " " OrElse Texto.Substring(0, 51) = " " Then
+                If Texto.Substring(49, 1) = " " OrElse Texto.Substring(50, 1) = " " Then
                     Morada1 = Texto.Substring(0, 50)
-                    Morada2 = Texto.Substring(50, 50)
+                    Morada2 = Texto.Substring(50)
 
                     Return True
                 Else
@@ -178,6 +178,8 @@ Partial Friend Class MotorGcp900
                             Return True
                         End If
                     Next
+
+                    Morada2 = Texto.Substring(50)
                 End If
             Else
                 ' Texts of 50 characters or fewer go whole into Morada1, and Morada2 is not
@@ -224,15 +226,15 @@ Partial Friend Class MotorGcp900
                         Row.Cliente = .Valor("Cliente")
                         Row.Nome = .Valor("Nome")
                         Row.Morada = .Valor("Fac_Mor")
-                        Row.Morada2 = .Valor("Fac_Mor2")
-                        Row.Localidade = .Valor("Fac_Local")
-                        Row.CodigoPostal = .Valor("Fac_Cp")
-                        Row.CodigoPostalLocalidade = .Valor("Fac_Cploc")
-                        Row.NumContribuinte = .Valor("NumContrib")
-                        Row.Pais = .Valor("Pais")
-                        Row.Telefone = .Valor("Fac_Tel")
-                        Row.Fax = .Valor("Fac_Fax")
-                        Row.EnderecoWeb = .Valor("EnderecoWeb")
+                        Row.Morada2 = Util.DBNULLParaString(.Valor("Fac_Mor2"))
+                        Row.Localidade = Util.DBNULLParaString(.Valor("Fac_Local"))
+                        Row.CodigoPostal = Util.DBNULLParaString(.Valor("Fac_Cp"))
+                        Row.CodigoPostalLocalidade = Util.DBNULLParaString(.Valor("Fac_Cploc"))
+                        Row.NumContribuinte = Util.DBNULLParaString(.Valor("NumContrib"))
+                        Row.Pais = Util.DBNULLParaString(.Valor("Pais"))
+                        Row.Telefone = Util.DBNULLParaString(.Valor("Fac_Tel"))
+                        Row.Fax = Util.DBNULLParaString(.Valor("Fac_Fax"))
+                        Row.EnderecoWeb = Util.DBNULLParaString(.Valor("EnderecoWeb"))
                         Row.AutoFacturacao = .Valor("AutoFacturacao")
 
                         DataSetERP.Clientes.Rows.Add(Row)
@@ -287,15 +289,15 @@ Partial Friend Class MotorGcp900
                         Row.Fornecedor = .Valor("Fornecedor")
                         Row.Nome = .Valor("Nome")
                         Row.Morada = .Valor("Morada")
-                        Row.Morada2 = .Valor("Morada2")
-                        Row.Localidade = .Valor("Local")
-                        Row.CodigoPostal = .Valor("Cp")
-                        Row.CodigoPostalLocalidade = .Valor("CpLoc")
-                        Row.NumContribuinte = .Valor("NumContrib")
-                        Row.Pais = .Valor("Pais")
-                        Row.Telefone = .Valor("Tel")
-                        Row.Fax = .Valor("Fax")
-                        Row.EnderecoWeb = .Valor("EnderecoWeb")
+                        Row.Morada2 = Util.DBNULLParaString(.Valor("Morada2"))
+                        Row.Localidade = Util.DBNULLParaString(.Valor("Local"))
+                        Row.CodigoPostal = Util.DBNULLParaString(.Valor("Cp"))
+                        Row.CodigoPostalLocalidade = Util.DBNULLParaString(.Valor("CpLoc"))
+                        Row.NumContribuinte = Util.DBNULLParaString(.Valor("NumContrib"))
+                        Row.Pais = Util.DBNULLParaString(.Valor("Pais"))
+                        Row.Telefone = Util.DBNULLParaString(.Valor("Tel"))
+                        Row.Fax = Util.DBNULLParaString(.Valor("Fax"))
+                        Row.EnderecoWeb = Util.DBNULLParaString(.Valor("EnderecoWeb"))
                         Row.AutoFacturacao = .Valor("AutoFacturacao")
 
                         DataSetERP.Fornecedores.Rows.Add(Row)
@@ -336,8 +338,6 @@ Partial Friend Class MotorGcp900
                         Paises.Add(Util.DBNULLParaString(.Valor("Pais")), Util.DBNULLParaString(.Valor("Pais")))
                         .Seguinte()
                     Loop While Not .NoFim
-
-                    DataSetERP.Clientes.AcceptChanges()
                 End If
             End With
 
