@@ -84,9 +84,9 @@ Partial Friend Class MotorGcp
         Try
             Texto = Texto.Trim
             If Texto.Length > 50 Then
-                If Texto.Substring(0, 50) = " " OrElse Texto.Substring(0, 51) = " " Then
+                If Texto.Substring(49, 1) = " " OrElse Texto.Substring(50, 1) = " " Then
                     Morada1 = Texto.Substring(0, 50)
-                    Morada2 = Texto.Substring(50, 50)
+                    Morada2 = Texto.Substring(50)
                     Return True
                 End If
                 Morada1 = Texto.Substring(0, 50)
