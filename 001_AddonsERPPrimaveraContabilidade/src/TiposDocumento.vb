@@ -61,7 +61,9 @@ Class TiposDocumento
 					If DataSetERP.RegrasTipoDocumento.Where(Function(x) x.TransactionType = TransactionType).Count > 0 Then Return False
 					If IsNothing(DataSetSAFTPT.TransactionType.FindByTransactionType(TransactionType)) Then Return False
 					If IsNothing(DataSetERP.TipoDocumento.FindByTipoDocumento(Para)) Then Return False
+				Next
 
+				For Each TransactionType As String In TransactionTypeRows
 					DataSetERP.RegrasTipoDocumento.Rows.Add(TransactionType, Para)
 				Next
 
