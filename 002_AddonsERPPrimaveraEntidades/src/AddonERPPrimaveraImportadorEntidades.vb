@@ -84,8 +84,9 @@ Public Class AddonERPPrimaveraImportadorEntidades
 
     Public Function InicializaAddonEntidades(BSO As Object, Optional Plataforma As Object = Nothing, Optional MostraForm As Boolean = False) As Object
         Try
-            ' The handler is added again on every call, and InicializaAddonDocumentos does not add
-            ' it.
+            ' The handler is removed before it is added, so repeated calls keep a single
+            ' subscription, and InicializaAddonDocumentos does not add it.
+            RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf CurrentDomain_AssemblyResolve
             AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf CurrentDomain_AssemblyResolve
 
             'Verificar se está licenciado
