@@ -68,7 +68,7 @@ Friend Class IEApolices
 
                 AdicionarLinhaAPartirDeObjecto(Me.Gestor.Edita(it.Item1, it.Item2, it.Item3), ParaDiff)
 
-                If contador > Max Then
+                If contador >= Max Then
                     Return True
                 End If
             Next
