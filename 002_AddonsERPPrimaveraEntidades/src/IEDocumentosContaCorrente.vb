@@ -107,7 +107,7 @@ Friend Class IEDocumentosContaCorrente
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
