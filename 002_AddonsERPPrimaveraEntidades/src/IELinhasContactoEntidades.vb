@@ -38,7 +38,15 @@ Class IELinhasContactoEntidades
     End Property
     Protected Overrides Sub AtualizaInterno(Objecto As Object, Linha As DataRow, ByRef Erros As String, ByRef Avisos As String)
         Try
-            Gestor.Actualiza(Objecto)
+            Dim Contacto = Gestor.Edita(Linha(ColunasChave(0)))
+            Dim LinhaEntidade As CrmBELinhaContactoEntidade = Objecto
+            For i As Integer = Contacto.LinhasEntidade.NumItens To 1 Step -1
+                With Contacto.LinhasEntidade.Edita(i)
+                    If .TipoEntidade = LinhaEntidade.TipoEntidade AndAlso .Entidade = LinhaEntidade.Entidade AndAlso .TipoContacto = LinhaEntidade.TipoContacto Then Contacto.LinhasEntidade.Remove(i)
+                End With
+            Next
+            Contacto.LinhasEntidade.Insere(LinhaEntidade)
+            Gestor.Actualiza(Contacto)
         Catch ex As Exception
             Erros = ex.Message
         End Try

@@ -80,18 +80,6 @@ Namespace ICrmBS900
             Next
         End Sub
 
-        ''' <summary>Stores a line in the lines of the contact with its IDContacto, in place of the line
-        ''' with the same IDContacto, TipoEntidade, Entidade and TipoContacto.</summary>
-        Public Overloads Sub Actualiza(Linha As CrmBE900.CrmBELinhaContactoEntidade)
-            Dim Contacto As CrmBE900.CrmBEContacto = Edita(Codigo(Linha.IDContacto))
-            For i As Integer = Contacto.LinhasEntidade.NumItens To 1 Step -1
-                Dim Outra As CrmBE900.CrmBELinhaContactoEntidade = Contacto.LinhasEntidade.Edita(i)
-                If Outra.IDContacto = Linha.IDContacto AndAlso Outra.TipoEntidade = Linha.TipoEntidade AndAlso Outra.Entidade = Linha.Entidade AndAlso Outra.TipoContacto = Linha.TipoContacto Then Contacto.LinhasEntidade.Remove(i)
-            Next
-            Contacto.LinhasEntidade.Insere(Linha)
-            Actualiza(Contacto)
-        End Sub
-
         Public Function DaDefCamposUtilEntidades() As StdBE900.StdBEDefCamposUtil
             Return DaDefCamposUtilLinhas()
         End Function
