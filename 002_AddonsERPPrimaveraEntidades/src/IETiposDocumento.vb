@@ -59,7 +59,7 @@ Friend Class IETiposDocumento
             Dim Continuar As Boolean
             For Each Obj In DadosOrigem
                 i += 1
-                RaiseProgresso(i + 1, DadosOrigem.Count, Continuar)
+                RaiseProgresso(i, DadosOrigem.Count, Continuar)
                 If Not Continuar Then Return False
                 ' The tuple items go to Edita in the order Ano (as Short), Documento,
                 ' TipoLancamento, which is the order the key columns are registered in.
