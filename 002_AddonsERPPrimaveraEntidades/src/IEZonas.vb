@@ -49,7 +49,7 @@ Friend Class IEZonas
             Dim Cancel = False
             For Each Chave In Lst
                 Contador += 1
-                Me.RaiseProgresso(Contador + 1, Lst.Count, Cancel)
+                Me.RaiseProgresso(Contador, Lst.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Chave.Item1 holds the zone key that Edita loads.
                 AdicionarLinhaAPartirDeObjecto(CType(Me.Gestor, _IGcpBSZonas).Edita(Chave.Item1), ParaDiff)
@@ -94,7 +94,7 @@ Friend Class IEZonas
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
