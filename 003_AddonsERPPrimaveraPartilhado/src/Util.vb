@@ -149,7 +149,7 @@ Public Module Util
     ''' <summary>
     ''' Splits an address so the first part is at most 50 characters, breaking at the last space
     ''' within them. Morada2 keeps that leading space. Without a space, Morada1 is the first 50
-    ''' characters. Whenever no split happens, Morada2 is left as the caller passed it.
+    ''' characters and Morada2 the rest. A shorter text leaves Morada2 as the caller passed it.
     ''' </summary>
     Public Function Morada(Texto As String, ByRef Morada1 As String, ByRef Morada2 As String) As Boolean
         Try
@@ -177,6 +177,7 @@ Public Module Util
                         Return True
                     End If
                 Next
+                Morada2 = Texto.Substring(50)
             Else
                 Morada1 = Texto
             End If
