@@ -105,9 +105,9 @@ Public Class BalancaBarbal
         End If
 
         '' Confirmar se tem formato válido "00000.00"
-        If Regex.IsMatch(Result, "^.+?([0-9]+\.)") Then
+        If Regex.IsMatch(Result, "^.*?([0-9]+\.)") Then
             '' Permite escolher o separador das casas decimais
-            Result = Regex.Match(Result, "^.+?([0-9]+)").Groups(1).Value
+            Result = Regex.Match(Result, "^.*?([0-9]+\.[0-9]*)").Groups(1).Value.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
             If ModoDepuracao Then
                 MsgBox("Resultado regex " & Result)
