@@ -15,8 +15,10 @@ Public Class BalancaTeste
     End Sub
 
     Public Function ObterPeso() As Double
-        ' Cancel returns an empty string, which cannot convert to Double.
-        Return InputBox("Indique o peso de teste?", "Balança de Testes", 1000)
+        ' Cancel returns an empty string, which gives -1, as a scale with no reading does.
+        Dim resposta As String = InputBox("Indique o peso de teste?", "Balança de Testes", 1000)
+        If resposta = "" Then Return -1
+        Return resposta
     End Function
 
 
