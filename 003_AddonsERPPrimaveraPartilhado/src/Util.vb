@@ -157,10 +157,10 @@ Public Module Util
 
             Texto = Texto.Trim()
             If Texto.Length > 50 Then
-                If Texto.Substring(0, 50) = " " OrElse Texto.Substring(0, 51) = " " Then
+                If Texto.Substring(49, 1) = " " OrElse Texto.Substring(50, 1) = " " Then
 
                     Morada1 = Texto.Substring(0, 50)
-                    Morada2 = Texto.Substring(50, 50)
+                    Morada2 = Texto.Substring(50)
 
 
                     Return True
@@ -296,7 +296,7 @@ Public Module Util
 
             Dim Colunas As String() = {}
             Dim Dados As String()
-            Dim LinhasDados As String() = My.Computer.Clipboard.GetText().Split(vbCrLf)
+            Dim LinhasDados As String() = Texto.Split(vbCrLf)
             If LinhasDados.Length < 2 Then Exit Function
             If LinhasDados(0).Replace(vbCr, "").Replace(vbLf, "").Replace(vbCrLf, "").Replace(vbTab, "").Trim().Length > 0 Then
                 Colunas = Split(LinhasDados(0), vbTab)
@@ -338,7 +338,7 @@ Public Module Util
             Return New List(Of String)
         End If
 
-        Dim LinhasDados As String() = My.Computer.Clipboard.GetText().Split(vbCrLf)
+        Dim LinhasDados As String() = Texto.Split(vbCrLf)
         If LinhasDados.Length = 0 Then
             Return New List(Of String)
         End If
