@@ -17,8 +17,8 @@ Public Module Util
 
     Public Function VerificaAtualizacoes(ByVal Titulo As String, ByVal XmlUrl As String, ByVal Assembly As Reflection.Assembly, Optional ByVal IndicaEstado As Boolean = False, Optional ByVal Logo As Image = Nothing) As Boolean
 
+        Dim XmlReader As XmlTextReader = Nothing
         Try
-            Dim XmlReader As XmlTextReader = Nothing
 
             XmlReader = New XmlTextReader(XmlUrl)
             XmlReader.DtdProcessing = DtdProcessing.Ignore
@@ -82,6 +82,10 @@ Public Module Util
                 MsgBox(ex.Message)
             End If
             Return False
+        Finally
+            If XmlReader IsNot Nothing Then
+                XmlReader.Close()
+            End If
         End Try
     End Function
 
