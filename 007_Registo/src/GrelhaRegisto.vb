@@ -20,6 +20,7 @@ Public Class GrelhaRegisto
             ' Assigning Nothing or the object already held does nothing, so the handler is not
             ' attached twice for the same object.
             If Not IsNothing(value) AndAlso Not value.Equals(pRegisto) Then
+                If Not IsNothing(pRegisto) Then RemoveHandler pRegisto.Alterado, AddressOf RegistoAlterado
                 pRegisto = value
                 AddHandler Me.Registo.Alterado, AddressOf RegistoAlterado
                 Me.RepositoryItemImageComboBoxRelevancia.Items.Clear()
