@@ -17,7 +17,7 @@ Public Class RegistoEventLog
             ' The EventLog object is created once and reused for later entries.
             If IsNothing(log) Then
                 log = New EventLog(My.Application.Info.ProductName)
-                log.Source = Id
+                log.Source = My.Application.Info.ProductName
             End If
             log.WriteEntry(Entrada.ParaTexto, Entrada.Tipo, Entrada.Codigo)
         Catch ex As Exception
