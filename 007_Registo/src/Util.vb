@@ -6,7 +6,7 @@ Public Module Util
     Friend Sub EscreverExcepcao(ex As System.Exception)
         ' The file is opened for append, so exceptions written within the same second end up in
         ' one file, one after another.
-        Dim SWExcepcao As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "excepcao-" & Now.ToString("yyyyMMddhhmmss") & ".log"), True)
+        Dim SWExcepcao As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.Temp, "excepcao-" & Now.ToString("yyyyMMddHHmmss") & ".log"), True)
         SWExcepcao.WriteLine(ex.ToString)
         SWExcepcao.Close()
     End Sub
