@@ -252,7 +252,9 @@ Friend Class Clientes
                 ' An empty masked code, or one that is already mapped, leaves the customer
                 ' without a rule and triggers the message below.
                 If CodigoViaMascara.Length > 0 AndAlso Not DicionarioCodigo2EntidadeID.ContainsKey(CodigoViaMascara) Then
-                    AdicionarRegra(CustomerRow.CustomerID, CodigoViaMascara)
+                    If Not AdicionarRegra(CustomerRow.CustomerID, CodigoViaMascara) Then
+                        NaoAdicionados.Add(CustomerRow.CustomerID)
+                    End If
                 Else
                     NaoAdicionados.Add(CustomerRow.CustomerID)
                 End If
