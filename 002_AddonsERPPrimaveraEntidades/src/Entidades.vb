@@ -51,7 +51,7 @@ Class IEVendedores
                 Total += 1
                 Dim Cancel As Boolean
                 ' Progress is reported before each row is loaded.
-                RaiseProgresso(Total + 1, Itens.Count, Cancel)
+                RaiseProgresso(Total, Itens.Count, Cancel)
                 If Not Cancel Then
                     Return False
                 End If
@@ -183,7 +183,7 @@ Class IESubFamilia
             For Each Item In Itens
                 Total += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(Total + 1, Itens.Count, Cancel)
+                RaiseProgresso(Total, Itens.Count, Cancel)
                 If Not Cancel Then
                     Return False
                 End If
@@ -292,7 +292,7 @@ Class IESocios
             For Each Socio In Itens
                 Total += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(Total + 1, Itens.Count, Cancel)
+                RaiseProgresso(Total, Itens.Count, Cancel)
                 If Not Cancel Then
                     Return False
                 End If
@@ -401,7 +401,7 @@ Class IEViaturas
             For Each Item In Itens
                 Total += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(Total + 1, Itens.Count, Cancel)
+                RaiseProgresso(Total, Itens.Count, Cancel)
                 If Not Cancel Then
                     Return False
                 End If

@@ -53,7 +53,7 @@ Friend Class IEPaises
             For Each k In lc
                 i += 1
                 Dim cancel As Boolean
-                RaiseProgresso(i + 1, lc.Count, cancel)
+                RaiseProgresso(i, lc.Count, cancel)
                 If Not cancel Then
                     Return False
                 End If
@@ -180,7 +180,7 @@ Friend Class IEIdiomas
             For Each k In lc
                 i += 1
                 Dim cancel As Boolean
-                RaiseProgresso(i + 1, lc.Count, cancel)
+                RaiseProgresso(i, lc.Count, cancel)
                 If Not cancel Then
                     Return False
                 End If
@@ -310,7 +310,7 @@ Friend Class IETipoTerceiro
             For Each k In lc
                 i += 1
                 Dim cancel As Boolean
-                RaiseProgresso(i + 1, lc.Count, cancel)
+                RaiseProgresso(i, lc.Count, cancel)
                 If Not cancel Then
                     Return False
                 End If

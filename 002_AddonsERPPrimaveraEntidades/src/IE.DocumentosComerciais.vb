@@ -48,7 +48,7 @@ Friend Class IEDocumentosVenda
             For Each registo In Registos
                 I = I + 1
                 Dim Cancel As Boolean
-                RaiseProgresso(I + 1, Registos.Count, Cancel)
+                RaiseProgresso(I, Registos.Count, Cancel)
                 If Cancel = False Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(registo.Item1), ParaDiff)
                 ' Max caps how many rows are added. With the default 999999, any shorter list

@@ -48,7 +48,7 @@ Friend Class IEDocumentosTesouraria
             For Each registo In Registos
                 I = I + 1
                 Dim Cancel As Boolean
-                RaiseProgresso(I + 1, Registos.Count, Cancel)
+                RaiseProgresso(I, Registos.Count, Cancel)
                 If Cancel = False Then Return False
                 ' Edita is called with True as its second argument both here and in
                 ' ObterObjecto, so listing and editing load the entity the same way.

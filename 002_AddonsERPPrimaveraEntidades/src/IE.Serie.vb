@@ -56,7 +56,7 @@ Friend MustInherit Class IESeries
             For Each registo In Registos
                 I = I + 1
                 Dim Cancel As Boolean
-                RaiseProgresso(I + 1, Registos.Count, Cancel)
+                RaiseProgresso(I, Registos.Count, Cancel)
                 If Cancel = False Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Modulo, registo.Item1, registo.Item2), ParaDiff)
                 ' Stops only when exactly Max rows have been added. A Max below 1 never

@@ -60,7 +60,7 @@ Friend Class IEApolices
 
                 ' continuar stays False until the progress handler sets it to True. If the handler
                 ' never sets it, loading stops at the first row and returns False.
-                RaiseProgresso(contador + 1, itens.Count, continuar)
+                RaiseProgresso(contador, itens.Count, continuar)
 
                 If Not continuar Then
                     Return False

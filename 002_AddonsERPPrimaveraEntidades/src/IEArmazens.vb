@@ -57,7 +57,7 @@ Friend Class IEArmazens
                 Dim Continuar As Boolean
                 ' The progress handler can cancel by leaving Continuar False, which makes the
                 ' whole read return False.
-                RaiseProgresso(Lin + 1, L.Count, Continuar)
+                RaiseProgresso(Lin, L.Count, Continuar)
 
                 If Not Continuar Then
                     Return False

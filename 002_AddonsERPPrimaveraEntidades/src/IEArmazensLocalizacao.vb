@@ -43,7 +43,7 @@ Partial Friend Class IEArmazensLocalizacao
                 i += 1
                 ' Cancel is set through the progress report and checked once per location, before
                 ' that location is read.
-                Me.RaiseProgresso(i + 1, Lista.Count, Cancel)
+                Me.RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Each listed location is read in full from the ERP by its first tuple item.
                 Me.AdicionarLinhaAPartirDeObjecto(Gestor.Edita(c.Item1), ParaDiff)

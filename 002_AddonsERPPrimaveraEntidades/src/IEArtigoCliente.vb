@@ -47,7 +47,7 @@ Friend Class IEArtigoCliente
             Dim Lista = Me.Lista()
             For Each c In Lista
                 i += 1
-                Me.RaiseProgresso(i + 1, Lista.Count, Cancel)
+                Me.RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Item1 is passed as the article and Item2 as the customer, matching Edita's use
                 ' in ObterObjecto.

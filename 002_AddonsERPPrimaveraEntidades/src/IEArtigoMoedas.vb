@@ -94,7 +94,7 @@ Friend Class IEArtigoMoedas
                 Dim continuar As Boolean
                 ' continuar starts False; the loop goes on only if it is True after
                 ' RaiseProgresso.
-                RaiseProgresso(pos + 1, listaItens.Count, continuar)
+                RaiseProgresso(pos, listaItens.Count, continuar)
                 If Not continuar Then
                     Return False
                 End If

@@ -72,7 +72,7 @@ Partial Friend Class IEArtigos
                 Dim continuar As Boolean
                 ' continuar starts False; the load goes on only if it is True after
                 ' RaiseProgresso, otherwise it returns False.
-                RaiseProgresso(pos + 1, listaItens.Count, continuar)
+                RaiseProgresso(pos, listaItens.Count, continuar)
                 If Not continuar Then
                     Return False
                 End If

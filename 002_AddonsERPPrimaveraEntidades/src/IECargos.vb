@@ -45,7 +45,7 @@ Friend Class IECargos
                 i += 1
                 Dim Continuar As Boolean
                 ' Reading stops and returns False unless RaiseProgresso sets Continuar to True.
-                RaiseProgresso(i + 1, Itens.Count, Continuar)
+                RaiseProgresso(i, Itens.Count, Continuar)
                 If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(Me.Gestor.Edita(Item.Item1), ParaDiff)
                 ' The check follows the increment, so Max = 10 reads ten positions, and a Max of 0

@@ -55,7 +55,7 @@ Friend Class IECentroTrabalho
             Dim Cancel As Boolean
             For Each item In Lista
                 NumReg = NumReg + 1
-                Me.RaiseProgresso(NumReg + 1, Lista.Count, Cancel)
+                Me.RaiseProgresso(NumReg, Lista.Count, Cancel)
                 If Not Cancel Then
                     Return False
                 End If

@@ -50,7 +50,7 @@ Class IEClientes
             Dim Lista = Me.Lista()
             For Each Cliente In Lista
                 I += 1
-                RaiseProgresso(I + 1, Lista.Count, Cancel)
+                RaiseProgresso(I, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 E = Gestor.Edita(Cliente.Item1)
                 AdicionarLinhaAPartirDeObjecto(E, ParaDiff)

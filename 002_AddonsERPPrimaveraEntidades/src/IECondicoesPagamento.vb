@@ -61,7 +61,7 @@ Friend Class IECondicoesPagamento
             For Each k In lc
                 i += 1
                 Dim cancel As Boolean
-                RaiseProgresso(i + 1, lc.Count, cancel)
+                RaiseProgresso(i, lc.Count, cancel)
                 If Not cancel Then
                     Return False
                 End If

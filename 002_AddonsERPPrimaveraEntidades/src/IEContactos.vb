@@ -49,7 +49,7 @@ Class IEContactos
             Dim Lista = Me.Lista()
             For Each Contacto In Lista
                 I += 1
-                RaiseProgresso(I + 1, Lista.Count, Cancel)
+                RaiseProgresso(I, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 E = Gestor.Edita(Contacto.Item1)
                 AdicionarLinhaAPartirDeObjecto(E, ParaDiff)

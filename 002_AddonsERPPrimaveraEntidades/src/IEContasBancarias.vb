@@ -59,7 +59,7 @@ Friend Class IEContasBancarias
 
             For Each n In todos
                 i += 1
-                RaiseProgresso(i + 1, todos.Count, cancel)
+                RaiseProgresso(i, todos.Count, cancel)
                 If cancel = False Then
                     Return False
                 End If

@@ -58,7 +58,7 @@ Friend Class IEContasBancariasTerceiros
                 i += 1
                 Dim Continuar As Boolean
                 ' Reading stops and returns False unless RaiseProgresso sets Continuar to True.
-                RaiseProgresso(i + 1, Itens.Count, Continuar)
+                RaiseProgresso(i, Itens.Count, Continuar)
                 If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Item.Item1, Item.Item2, Item.Item3), ParaDiff)
                 ' i is counted first, so Max = 5 reads five accounts, and a Max of 0 still reads

@@ -59,7 +59,7 @@ Partial Friend Class IEContasPlanosAlternativos
                 Dim Continuar As Boolean
                 ' This flag has the opposite sense to the journals importer's Cancel: it means
                 ' continue.
-                RaiseProgresso(i + 1, Lista.Count, Continuar)
+                RaiseProgresso(i, Lista.Count, Continuar)
                 ' A False flag after the progress event ends loading, and the method returns
                 ' False.
                 If Continuar = False Then Return False

@@ -50,7 +50,7 @@ Friend Class IEDepartamento
             Dim Cancel As Boolean
             For Each tpl In L
                 Cont += 1
-                RaiseProgresso(Cont + 1, L.Count, Cancel)
+                RaiseProgresso(Cont, L.Count, Cancel)
                 If Not Cancel Then Return False
                 ' The first item of each listed tuple is the key passed to Edita.
                 AdicionarLinhaAPartirDeObjecto(CType(Gestor, IRhpBSDepartamentos).Edita(tpl.Item1), ParaDiff)

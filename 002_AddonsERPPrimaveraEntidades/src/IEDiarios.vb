@@ -106,7 +106,7 @@ Partial Friend Class IEDiarios
             For Each itm In Lista
                 i += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(i + 1, Lista.Count, Cancel)
+                RaiseProgresso(i, Lista.Count, Cancel)
                 ' Rows added before cancelling are not removed here.
                 If Cancel = False Then Return False
                 ' Each tuple carries the three key values, passed in the same order ObterObjecto

@@ -62,7 +62,7 @@ Class IEDocumentosBancos
             Dim Lista As List(Of Tuple(Of String)) = Me.Lista
             For Each R In Lista
                 NumVezes += 1
-                RaiseProgresso(NumVezes + 1, Lista.Count, Cancel)
+                RaiseProgresso(NumVezes, Lista.Count, Cancel)
                 If Cancel = False Then
                     Return False
                 End If

@@ -48,7 +48,7 @@ Friend Class IEDocumentosCompras
             Dim Cancelar As Boolean
             For Each Compra In Tabela
                 i += 1
-                RaiseProgresso(i + 1, Tabela.Count, Cancelar)
+                RaiseProgresso(i, Tabela.Count, Cancelar)
                 If Not Cancelar Then
                     Return False
                 End If

@@ -51,7 +51,7 @@ Friend Class IEDocumentosStocks
             Dim Cancelar As Boolean
             For Each Stock In Tabela
                 i += 1
-                RaiseProgresso(i + 1, Tabela.Count, Cancelar)
+                RaiseProgresso(i, Tabela.Count, Cancelar)
                 If Not Cancelar Then
                     Return False
                 End If

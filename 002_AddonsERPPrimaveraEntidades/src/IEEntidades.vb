@@ -62,7 +62,7 @@ Partial Friend Class IECompanhias
 
                 i += 1
                 Dim bCancel As Boolean
-                RaiseProgresso(i + 1, registos.Count, bCancel)
+                RaiseProgresso(i, registos.Count, bCancel)
                 If Not bCancel Then
                     Return False
                 End If
@@ -190,7 +190,7 @@ Partial Friend Class IEFamilia
 
                 i += 1
                 Dim bCancel As Boolean
-                RaiseProgresso(i + 1, registos.Count, bCancel)
+                RaiseProgresso(i, registos.Count, bCancel)
                 If Not bCancel Then
                     Return False
                 End If
@@ -322,7 +322,7 @@ Friend Class IEArtigoFornecedor
 
                 i += 1
                 Dim bCancel As Boolean
-                RaiseProgresso(i + 1, registos.Count, bCancel)
+                RaiseProgresso(i, registos.Count, bCancel)
                 If Not bCancel Then
                     Return False
                 End If

@@ -46,7 +46,7 @@ Friend Class IEEstabelecimento
             Dim Cancel As Boolean
             For Each tpl In L
                 Cont += 1
-                RaiseProgresso(Cont + 1, L.Count, Cancel)
+                RaiseProgresso(Cont, L.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Each tuple's first item is the key handed to Edita.
                 AdicionarLinhaAPartirDeObjecto(CType(Gestor, IRhpBSEstabelecimentos).Edita(tpl.Item1), ParaDiff)

@@ -58,7 +58,7 @@ Friend Class IEFornecedores
 
             For Each Tuple In Lista
                 Cont += 1
-                RaiseProgresso(Cont + 1, Lista.Count, Cancel)
+                RaiseProgresso(Cont, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Tuple.Item1), ParaDiff)
                 If Cont >= Max Then Exit For

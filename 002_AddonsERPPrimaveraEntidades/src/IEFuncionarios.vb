@@ -63,7 +63,7 @@ Friend Class IEFuncionarios
                 Numerador += 1
 
                 Dim Continuar As Boolean
-                MyBase.RaiseProgresso(Numerador + 1, Lista.Count, Continuar)
+                MyBase.RaiseProgresso(Numerador, Lista.Count, Continuar)
                 If Continuar = False Then Return False
 
                 Dim ToAdd = Me.Gestor.Edita(Cli.Item1)

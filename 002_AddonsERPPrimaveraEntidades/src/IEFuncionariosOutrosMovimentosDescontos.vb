@@ -78,7 +78,7 @@ Friend Class IEFuncionariosOutrosMovimentosDescontos
                 Numerador += 1
 
                 Dim Continuar As Boolean
-                MyBase.RaiseProgresso(Numerador + 1, Lista.Count, Continuar)
+                MyBase.RaiseProgresso(Numerador, Lista.Count, Continuar)
                 If Continuar = False Then Return False
 
                 ' Each entry is loaded by the same employee and deduction pair that identifies

@@ -56,7 +56,7 @@ Friend Class IEFuncionariosPagamentos
 
                 Contador += 1
 
-                RaiseProgresso(Contador + 1, Lista.Count, TerminarCargaFicheiros)
+                RaiseProgresso(Contador, Lista.Count, TerminarCargaFicheiros)
 
                 ' If the flag is False after the progress event, the load stops and returns False.
                 ' Rows already added are kept.

@@ -48,7 +48,7 @@ Partial Friend Class IEGrupoContas
             Dim Continuar As Boolean
             For Each Obj In DadosOrigem
                 i += 1
-                RaiseProgresso(i + 1, DadosOrigem.Count, Continuar)
+                RaiseProgresso(i, DadosOrigem.Count, Continuar)
                 If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Obj.Item1), ParaDiff)
                 If i = Max Then Return True

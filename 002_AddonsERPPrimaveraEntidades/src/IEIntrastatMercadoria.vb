@@ -54,7 +54,7 @@ Friend Class IEIntrastatMercadoria
             Dim Cancel = False
             For Each Chave In Lst
                 Contador += 1
-                Me.RaiseProgresso(Contador + 1, Lst.Count, Cancel)
+                Me.RaiseProgresso(Contador, Lst.Count, Cancel)
                 If Not Cancel Then Return False
                 AdicionarLinhaAPartirDeObjecto(CType(Me.Gestor, _IGcpBSIntrastatMercadoria).Edita(Chave.Item1), ParaDiff)
                 ' Stops only on exact equality, so a Max of zero or less loads every key.

@@ -62,7 +62,7 @@ Class IELinhasContactoEntidades
             Dim Lista = New IEContactos(Erp, SMO).Lista()
             For Each Contacto In Lista
                 I += 1
-                RaiseProgresso(I + 1, Lista.Count, Cancel)
+                RaiseProgresso(I, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 E = Gestor.Edita(Contacto.Item1)
                 ' Line collections are numbered from 1, and a contact with no lines adds no

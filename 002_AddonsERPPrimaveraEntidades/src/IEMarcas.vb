@@ -61,7 +61,7 @@ Friend Class IEMarcas
                 Lin += 1
                 Dim Continuar As Boolean
                 ' Leaving Continuar False cancels the read and returns False.
-                RaiseProgresso(Lin + 1, L.Count, Continuar)
+                RaiseProgresso(Lin, L.Count, Continuar)
                 If Not Continuar Then
                     Return False
                 End If

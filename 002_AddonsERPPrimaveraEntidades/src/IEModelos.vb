@@ -69,7 +69,7 @@ Friend Class IEModelos
 
                 Lin += 1
                 Dim Continuar As Boolean
-                RaiseProgresso(Lin + 1, L.Count, Continuar)
+                RaiseProgresso(Lin, L.Count, Continuar)
                 If Not Continuar Then
                     Return False
                 End If

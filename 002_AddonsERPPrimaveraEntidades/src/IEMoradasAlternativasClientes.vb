@@ -92,7 +92,7 @@ Friend Class IEMoradasAlternativasClientes
                 i += 1
                 ' Cancel comes back from the progress report and is checked before each address is
                 ' read.
-                Me.RaiseProgresso(i + 1, Lista.Count, Cancel)
+                Me.RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Each address is read by entity type, customer and address code, in that order.
                 Me.AdicionarLinhaAPartirDeObjecto(Gestor.Edita(TipoEntidade, c.Item1, c.Item2), ParaDiff)

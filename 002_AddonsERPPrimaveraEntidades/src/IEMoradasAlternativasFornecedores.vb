@@ -68,7 +68,7 @@ Friend Class IEMoradasAlternativasFornecedores
 
             For Each Tuple In Lista
                 Cont += 1
-                RaiseProgresso(Cont + 1, Lista.Count, Cancel)
+                RaiseProgresso(Cont, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(TipoEntidade, Tuple.Item1, Tuple.Item2), ParaDiff)
                 If Cont >= Max Then Exit For

@@ -46,7 +46,7 @@ Friend Class IENacionalidades
 
                 ' continuar stays False until the progress handler sets it to True. If the handler
                 ' never sets it, loading stops at the first row and returns False.
-                RaiseProgresso(contador + 1, itens.Count, continuar)
+                RaiseProgresso(contador, itens.Count, continuar)
 
                 If Not continuar Then
                     Return False

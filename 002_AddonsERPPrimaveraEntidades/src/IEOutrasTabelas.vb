@@ -58,7 +58,7 @@ Friend Class IEPostosTrabalho
             For Each RowGR In Lista
                 i += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(i + 1, Lista.Count, Cancel)
+                RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Each entry's Item1 is the key passed to Edita, so every row is built from a
                 ' fully loaded entity rather than from the list entry itself.
@@ -175,7 +175,7 @@ Friend Class IEProducaoSeccoes
             For Each RowGR In Lista
                 i += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(i + 1, Lista.Count, Cancel)
+                RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 Dim objecto = Gestor.Edita(RowGR.Item1)
                 AdicionarLinhaAPartirDeObjecto(objecto, ParaDiff)
@@ -278,7 +278,7 @@ Friend Class IESeccoes
             For Each RowGR In Lista
                 i += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(i + 1, Lista.Count, Cancel)
+                RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 Dim objecto = Gestor.Edita(RowGR.Item1)
                 AdicionarLinhaAPartirDeObjecto(objecto, ParaDiff)
@@ -380,7 +380,7 @@ Friend Class IEOperadores
             For Each RowGR In Lista
                 i += 1
                 Dim Cancel As Boolean
-                RaiseProgresso(i + 1, Lista.Count, Cancel)
+                RaiseProgresso(i, Lista.Count, Cancel)
                 If Not Cancel Then Return False
                 Dim objecto = Gestor.Edita(RowGR.Item1)
                 AdicionarLinhaAPartirDeObjecto(objecto, ParaDiff)

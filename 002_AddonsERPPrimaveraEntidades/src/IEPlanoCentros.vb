@@ -50,7 +50,7 @@ Friend Class IEPlanoCentros
             Dim Cancel As Boolean
             For Each tpl In L
                 Cont += 1
-                RaiseProgresso(Cont + 1, L.Count, Cancel)
+                RaiseProgresso(Cont, L.Count, Cancel)
                 If Not Cancel Then Return False
                 ' Item1 is passed as the year and Item2 as the centre, following the argument
                 ' order of Edita.

@@ -60,7 +60,7 @@ Class IEPlanoSelo
         i += 1
         Dim continuar As Boolean
         ' Stops and returns False when the progress handler leaves continuar False.
-        RaiseProgresso(i + 1, lista.Count, continuar)
+        RaiseProgresso(i, lista.Count, continuar)
         If (Not continuar) Then Return False
 
         AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Elemento.Item1, Elemento.Item2), ParaDiff)

@@ -56,7 +56,7 @@ Class IEPlanosAlternativos
             Dim Lista = Me.Lista
             For Each R In Lista
                 NumVezes += 1
-                RaiseProgresso(NumVezes + 1, Lista.Count, Cancel)
+                RaiseProgresso(NumVezes, Lista.Count, Cancel)
                 If Cancel = False Then
                     Return False
                 End If

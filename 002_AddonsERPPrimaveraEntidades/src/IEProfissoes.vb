@@ -48,7 +48,7 @@ Friend Class IEProfissoes
             For Each tup In Itens
                 Contador += 1
                 Dim Continuar As Boolean
-                RaiseProgresso(Contador + 1, Itens.Count, Continuar)
+                RaiseProgresso(Contador, Itens.Count, Continuar)
                 ' Continuar is set by the progress call. Leaving it False ends the read and
                 ' returns False.
                 If Not Continuar Then

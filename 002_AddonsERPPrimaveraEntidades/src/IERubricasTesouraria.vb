@@ -49,7 +49,7 @@ Class IERubricasTesouraria
                 ' Continuar starts as False, so the loop goes on only if it is True after
                 ' RaiseProgresso.
                 Dim Continuar As Boolean
-                RaiseProgresso(count + 1, Lista.Count, Continuar)
+                RaiseProgresso(count, Lista.Count, Continuar)
                 If Not Continuar Then
                     Return False
                 End If

@@ -46,7 +46,7 @@ Friend Class IETaxasIva
                 i += 1
                 Dim Continuar As Boolean
                 ' Reading stops and returns False unless RaiseProgresso sets Continuar to True.
-                RaiseProgresso(i + 1, Itens.Count, Continuar)
+                RaiseProgresso(i, Itens.Count, Continuar)
                 If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Item.Item1), ParaDiff)
                 ' i is counted before this check, so Max = 5 reads exactly five items, and a Max

@@ -45,7 +45,7 @@ Friend Class IETipoArtigo
 
                 ' continuar stays False until the progress handler sets it to True. If the handler
                 ' never sets it, loading stops at the first row.
-                RaiseProgresso(contador + 1, itens.Count, continuar)
+                RaiseProgresso(contador, itens.Count, continuar)
 
                 If Not continuar Then
                     Return False

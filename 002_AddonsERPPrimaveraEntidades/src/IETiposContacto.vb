@@ -60,7 +60,7 @@ Friend Class IETiposContacto
                 Dim Continuar As Boolean
                 ' If the progress handler leaves Continuar False, the read stops at once and the
                 ' method returns False.
-                RaiseProgresso(iTamanho + 1, L.Count, Continuar)
+                RaiseProgresso(iTamanho, L.Count, Continuar)
                 If Not Continuar Then
                     Return False
                 End If

@@ -50,7 +50,7 @@ Friend Class IEUnidades
             Dim Cancel = False
             For Each Chave In Lst
                 Contador += 1
-                Me.RaiseProgresso(Contador + 1, Lst.Count, Cancel)
+                Me.RaiseProgresso(Contador, Lst.Count, Cancel)
                 If Not Cancel Then Return False
                 AdicionarLinhaAPartirDeObjecto(CType(Me.Gestor, _IGcpBSUnidades).Edita(Chave.Item1), ParaDiff)
                 ' With >=, Max = 3 stops after the third key, and a Max of zero or less still

@@ -64,7 +64,7 @@ Friend Class IEUnidadesTempo
 
                 Dim Continuar As Boolean
                 ' When Continuar comes back False the read stops early and returns False.
-                MyBase.RaiseProgresso(Numerador + 1, Lista.Count, Continuar)
+                MyBase.RaiseProgresso(Numerador, Lista.Count, Continuar)
                 If Continuar = False Then Return False
 
                 Dim ToAdd = Me.Gestor.Edita(Cli.Item1)
