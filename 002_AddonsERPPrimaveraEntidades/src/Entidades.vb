@@ -104,7 +104,7 @@ Class IEVendedores
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -232,7 +232,7 @@ Class IESubFamilia
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -338,7 +338,7 @@ Class IESocios
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -448,7 +448,7 @@ Class IEViaturas
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

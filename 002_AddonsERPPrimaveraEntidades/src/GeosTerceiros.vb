@@ -110,7 +110,7 @@ Friend Class IEPaises
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
 
         End Try
 
@@ -237,7 +237,7 @@ Friend Class IEIdiomas
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
 
         End Try
 
@@ -364,7 +364,7 @@ Friend Class IETipoTerceiro
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
 
         End Try
 

@@ -89,7 +89,7 @@ Friend Class IEDocumentosVenda
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

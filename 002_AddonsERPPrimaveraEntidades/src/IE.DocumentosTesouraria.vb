@@ -92,7 +92,7 @@ Friend Class IEDocumentosTesouraria
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

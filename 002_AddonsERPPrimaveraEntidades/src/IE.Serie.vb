@@ -98,7 +98,7 @@ Friend MustInherit Class IESeries
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -106,7 +106,7 @@ Friend Class IEAlternativa
             Return Activator.CreateInstance(EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -110,7 +110,7 @@ Friend Class IEApolices
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -112,7 +112,7 @@ Friend Class IEArmazens
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
 
     End Function

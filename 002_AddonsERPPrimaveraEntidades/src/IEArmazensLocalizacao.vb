@@ -86,7 +86,7 @@ Partial Friend Class IEArmazensLocalizacao
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -90,7 +90,7 @@ Friend Class IEArtigoCliente
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

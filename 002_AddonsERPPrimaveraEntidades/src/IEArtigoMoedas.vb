@@ -165,7 +165,7 @@ Friend Class IEArtigoMoedas
             End If
         Catch ex As Exception
             Call MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
 
 

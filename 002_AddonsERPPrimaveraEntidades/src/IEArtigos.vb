@@ -141,7 +141,7 @@ Partial Friend Class IEArtigos
             End If
         Catch ex As Exception
             Call MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
 
 

@@ -160,7 +160,7 @@ Friend Class IEArtigosIdiomas
             End If
         Catch ex As Exception
             Call MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
 
 

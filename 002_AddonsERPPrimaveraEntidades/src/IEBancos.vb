@@ -112,7 +112,7 @@ Friend Class IEBancos
 
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

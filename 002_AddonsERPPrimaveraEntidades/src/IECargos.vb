@@ -89,7 +89,7 @@ Friend Class IECargos
             Return Activator.CreateInstance(Me.EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString())
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -92,7 +92,7 @@ Friend Class IECategoriasProfissionais
             Return Activator.CreateInstance(Me.EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString())
-            Return False
+            Return Nothing
         End Try
     End Function
 

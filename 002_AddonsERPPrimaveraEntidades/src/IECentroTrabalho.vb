@@ -103,7 +103,7 @@ Friend Class IECentroTrabalho
             Return Activator.CreateInstance(EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

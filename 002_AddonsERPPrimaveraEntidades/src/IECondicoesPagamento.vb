@@ -119,7 +119,7 @@ Friend Class IECondicoesPagamento
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
 
         End Try
 

@@ -95,7 +95,7 @@ Class IEContactos
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
     ''' <summary>

@@ -114,7 +114,7 @@ Friend Class IEContasBancarias
 
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

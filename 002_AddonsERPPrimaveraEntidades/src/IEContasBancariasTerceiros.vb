@@ -104,7 +104,7 @@ Friend Class IEContasBancariasTerceiros
             Return Activator.CreateInstance(EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -111,7 +111,7 @@ Partial Friend Class IEContasPlanosAlternativos
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -181,7 +181,7 @@ Partial Friend Class IEDiarios
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -109,7 +109,7 @@ Class IEDocumentosBancos
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -121,7 +121,7 @@ Partial Friend Class IECompanhias
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -241,7 +241,7 @@ Partial Friend Class IEFamilia
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -373,7 +373,7 @@ Friend Class IEArtigoFornecedor
         Catch ex As Exception
 
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

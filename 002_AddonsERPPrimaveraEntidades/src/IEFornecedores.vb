@@ -102,7 +102,7 @@ Friend Class IEFornecedores
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

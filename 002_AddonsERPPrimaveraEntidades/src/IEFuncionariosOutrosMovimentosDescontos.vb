@@ -105,7 +105,7 @@ Friend Class IEFuncionariosOutrosMovimentosDescontos
             Return Activator.CreateInstance(Me.EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

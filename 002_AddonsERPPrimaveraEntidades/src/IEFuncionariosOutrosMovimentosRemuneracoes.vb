@@ -110,7 +110,7 @@ Friend Class IEFuncionariosOutrosMovimentosRemuneracoes
 
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

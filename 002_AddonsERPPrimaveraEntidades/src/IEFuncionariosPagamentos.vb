@@ -96,7 +96,7 @@ Friend Class IEFuncionariosPagamentos
 
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

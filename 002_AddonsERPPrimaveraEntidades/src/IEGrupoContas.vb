@@ -84,7 +84,7 @@ Partial Friend Class IEGrupoContas
             Return Activator.CreateInstance(EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

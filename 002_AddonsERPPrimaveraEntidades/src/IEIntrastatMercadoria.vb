@@ -99,7 +99,7 @@ Friend Class IEIntrastatMercadoria
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

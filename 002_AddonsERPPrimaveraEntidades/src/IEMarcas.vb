@@ -119,7 +119,7 @@ Friend Class IEMarcas
 
         Catch ex As Exception
             MsgBox(ex.ToString())
-            Return False
+            Return Nothing
         End Try
 
     End Function

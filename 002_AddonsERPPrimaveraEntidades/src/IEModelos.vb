@@ -130,7 +130,7 @@ Friend Class IEModelos
 
         Catch ex As Exception
             MsgBox(ex.ToString())
-            Return False
+            Return Nothing
         End Try
 
     End Function

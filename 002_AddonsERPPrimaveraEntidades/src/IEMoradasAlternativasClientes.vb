@@ -145,7 +145,7 @@ Friend Class IEMoradasAlternativasClientes
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

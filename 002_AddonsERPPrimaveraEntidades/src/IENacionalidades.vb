@@ -101,7 +101,7 @@ Friend Class IENacionalidades
             End If
         Catch e As Exception
             MsgBox(e.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -99,7 +99,7 @@ Friend Class IEOperacoes
             Return Activator.CreateInstance(EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

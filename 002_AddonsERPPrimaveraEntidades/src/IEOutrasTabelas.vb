@@ -217,7 +217,7 @@ Friend Class IEProducaoSeccoes
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -318,7 +318,7 @@ Friend Class IESeccoes
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
@@ -420,7 +420,7 @@ Friend Class IEOperadores
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

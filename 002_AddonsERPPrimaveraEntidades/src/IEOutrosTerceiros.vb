@@ -111,7 +111,7 @@ Friend Class IEOutrosTerceiros
 
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -117,7 +117,7 @@ Class IEPlanoContas
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

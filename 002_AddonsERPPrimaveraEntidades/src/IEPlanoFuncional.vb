@@ -123,7 +123,7 @@ Class IEPlanoFuncional
       End If
     Catch ex As Exception
       MsgBox(ex.ToString)
-      Return False
+      Return Nothing
     End Try
   End Function
 

@@ -123,7 +123,7 @@ Class IEPlanoIva
       End If
     Catch ex As Exception
       MsgBox(ex.ToString)
-      Return False
+      Return Nothing
     End Try
   End Function
 

@@ -107,7 +107,7 @@ Class IEPlanosAlternativos
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -95,7 +95,7 @@ Class IERubricasTesouraria
             End If
         Catch ex As System.Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -97,7 +97,7 @@ Friend Class IETipoArtigo
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

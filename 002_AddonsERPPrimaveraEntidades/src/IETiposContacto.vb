@@ -116,7 +116,7 @@ Friend Class IETiposContacto
             End If
         Catch e As Exception
             MsgBox(e.ToString())
-            Return False
+            Return Nothing
         End Try
     End Function
 

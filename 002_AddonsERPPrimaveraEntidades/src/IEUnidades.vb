@@ -95,7 +95,7 @@ Friend Class IEUnidades
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -108,7 +108,7 @@ Friend Class IEUnidadesTempo
             Return Activator.CreateInstance(Me.EntidadeType)
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return False
+            Return Nothing
         End Try
     End Function
 
