@@ -104,8 +104,8 @@ Friend Class IEArtigoMoedas
                     ' match the key columns.
                     AdicionarLinhaAPartirDeObjecto(.Edita(item.Item1, item.Item2, item.Item3), ParaDiff)
                 End With
-                ' Uses >, so with Max = 50 it returns after the 51st price row.
-                If pos > Max Then Return True
+                ' With Max = 50 it returns after the 50th price row.
+                If pos >= Max Then Return True
             Next
 
             Return True

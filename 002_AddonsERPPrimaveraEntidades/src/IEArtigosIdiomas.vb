@@ -100,8 +100,8 @@ Friend Class IEArtigosIdiomas
                     ' Item1 and Item2 are passed to Edita in the same order as the key columns.
                     AdicionarLinhaAPartirDeObjecto(.Edita(item.Item1, item.Item2), ParaDiff)
                 End With
-                ' Uses >, so with Max = 50 it returns after the 51st row.
-                If pos > Max Then Return True
+                ' With Max = 50 it returns after the 50th row.
+                If pos >= Max Then Return True
             Next
 
             Return True
