@@ -33,8 +33,13 @@ Public Class ImportadorTests
 
     <Fact>
     Public Sub RegrasAutomaticasEPorMascaraMapeiamContasDiariosTiposEEntidades()
-        Dim Motor = NovoImportador(NovaEmpresa())
+        Dim Erp = NovaEmpresa()
+        ' Optional fields the ERP holds as null.
+        Erp.Empresa.Tabela("Clientes").Select("Cliente = 'C001'")(0)("Fac_Fax") = DBNull.Value
+        Erp.Empresa.Tabela("Fornecedores").Select("Fornecedor = 'F001'")(0)("Morada2") = DBNull.Value
+        Dim Motor = NovoImportador(Erp)
         AbreSAFT(Motor)
+        Assert.NotNull(Motor.DataSetERP.Fornecedores.FindByFornecedor("F001"))
 
         With Motor
             ' Same AccountID as an ERP movement account.

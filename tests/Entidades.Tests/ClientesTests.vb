@@ -223,6 +223,7 @@ Public Class DiariosTests
     Public Sub ObterDoERP_CarregaOsDiariosComOsNumeradores()
         Ambiente.Executar(
             Sub(A)
+                A.Erp.Empresa.Tabela("NumeradoresDiarios").Rows(0)("Numerador06") = 6
                 Dim I As New IEDiarios(A.Erp, A.SMO)
                 Assert.True(I.Inicializar())
                 Assert.True(I.ObterDoERP())
@@ -230,6 +231,7 @@ Public Class DiariosTests
                 Assert.Equal("Diário Geral", Unica("Descricao"))
                 Assert.Equal(3, Unica("Numerador01"))
                 Assert.Equal(1, Unica("Numerador02"))
+                Assert.Equal({6, 0}, {Unica("Numerador06"), Unica("Numerador07")})
             End Sub)
     End Sub
 

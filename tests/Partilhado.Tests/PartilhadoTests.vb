@@ -88,8 +88,10 @@ Public Class PartilhadoTests
     End Sub
 
     ''' <summary>Over a socat pty pair, with the serial-line stand-in (stubs/LinhaSerie) preloaded.</summary>
-    <Fact>
-    Public Sub ObterPesoBalancaConfiguradaLeOPesoDaBalanca()
+    <Theory>
+    <InlineData("1250", 1250)>
+    <InlineData("12.5", 12.5)>
+    Public Sub ObterPesoBalancaConfiguradaLeOPesoDaBalanca(Lido As String, Esperado As Double)
         Dim Ligacao As String = Path.Combine(Pasta, "balanca-erp")
         Dim Dispositivo As String = Path.Combine(Pasta, "balanca-dispositivo")
         Dim Balanca As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(PartilhadoTests).Assembly.CodeBase).LocalPath), "Balanca.exe")
@@ -99,7 +101,7 @@ Public Class PartilhadoTests
                     If File.Exists(Dispositivo) Then Exit For
                     Threading.Thread.Sleep(100)
                 Next
-                Using Dispositivo_ As Process = Process.Start(New ProcessStartInfo("mono", """" & Balanca & """ """ & Dispositivo & """ 1250") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Using Dispositivo_ As Process = Process.Start(New ProcessStartInfo("mono", """" & Balanca & """ """ & Dispositivo & """ " & Lido) With {.UseShellExecute = False, .RedirectStandardOutput = True})
                     Try
                         Dispositivo_.StandardOutput.ReadLine()
                         Dim Parametros As New Parametros(Erp)
@@ -107,7 +109,7 @@ Public Class PartilhadoTests
                         Parametros.GuardarParametro("ConfigBalanca1Port", Ligacao)
                         Dim Peso As Double
                         Assert.Empty(RespondeMensagens(Sub() Peso = ObterPesoBalancaConfigurada(Erp, Plataforma)))
-                        Assert.Equal(1250, Peso)
+                        Assert.Equal(Esperado, Peso)
                     Finally
                         Dispositivo_.Kill()
                     End Try
@@ -127,6 +129,11 @@ Public Class PartilhadoTests
         Assert.True(Util.Morada("  Rua Curta, 1  ", Morada1, Morada2))
         Assert.Equal("Rua Curta, 1", Morada1)
         Assert.Equal(" Bloco B, 3.º andar esquerdo", Morada2)
+        ' A space right after the first 50 characters, and no space at all.
+        Assert.True(Util.Morada(New String("a"c, 45) & " 1234 Bloco C", Morada1, Morada2))
+        Assert.Equal({New String("a"c, 45) & " 1234", " Bloco C"}, {Morada1, Morada2})
+        Assert.True(Util.Morada(New String("b"c, 55), Morada1, Morada2))
+        Assert.Equal({New String("b"c, 50), "bbbbb"}, {Morada1, Morada2})
     End Sub
 
     <Theory>
