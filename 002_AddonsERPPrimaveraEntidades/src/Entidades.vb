@@ -49,10 +49,10 @@ Class IEVendedores
             ' Item1 of each listed tuple is the key passed to Edita.
             For Each Vendedor In Itens
                 Total += 1
-                Dim Cancel As Boolean
+                Dim Continuar As Boolean
                 ' Progress is reported before each row is loaded.
-                RaiseProgresso(Total, Itens.Count, Cancel)
-                If Not Cancel Then
+                RaiseProgresso(Total, Itens.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Vendedor.Item1), ParaDiff)
@@ -182,9 +182,9 @@ Class IESubFamilia
             Dim Itens = Lista()
             For Each Item In Itens
                 Total += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(Total, Itens.Count, Cancel)
-                If Not Cancel Then
+                Dim Continuar As Boolean
+                RaiseProgresso(Total, Itens.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 ' EditaSubFamilia takes the sub-family first and the family second, the
@@ -291,9 +291,9 @@ Class IESocios
             Dim Itens = Lista()
             For Each Socio In Itens
                 Total += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(Total, Itens.Count, Cancel)
-                If Not Cancel Then
+                Dim Continuar As Boolean
+                RaiseProgresso(Total, Itens.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Socio.Item1), ParaDiff)
@@ -400,9 +400,9 @@ Class IEViaturas
             Dim Itens = Lista()
             For Each Item In Itens
                 Total += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(Total, Itens.Count, Cancel)
-                If Not Cancel Then
+                Dim Continuar As Boolean
+                RaiseProgresso(Total, Itens.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 ' Item1 of each listed tuple is the vehicle key passed to Edita.

@@ -52,9 +52,9 @@ Friend Class IEPaises
 
             For Each k In lc
                 i += 1
-                Dim cancel As Boolean
-                RaiseProgresso(i, lc.Count, cancel)
-                If Not cancel Then
+                Dim continuar As Boolean
+                RaiseProgresso(i, lc.Count, continuar)
+                If Not continuar Then
                     Return False
                 End If
 
@@ -179,9 +179,9 @@ Friend Class IEIdiomas
 
             For Each k In lc
                 i += 1
-                Dim cancel As Boolean
-                RaiseProgresso(i, lc.Count, cancel)
-                If Not cancel Then
+                Dim continuar As Boolean
+                RaiseProgresso(i, lc.Count, continuar)
+                If Not continuar Then
                     Return False
                 End If
 
@@ -309,9 +309,9 @@ Friend Class IETipoTerceiro
 
             For Each k In lc
                 i += 1
-                Dim cancel As Boolean
-                RaiseProgresso(i, lc.Count, cancel)
-                If Not cancel Then
+                Dim continuar As Boolean
+                RaiseProgresso(i, lc.Count, continuar)
+                If Not continuar Then
                     Return False
                 End If
 

@@ -47,9 +47,9 @@ Friend Class IEDocumentosVenda
             Dim Registos = Lista()
             For Each registo In Registos
                 I = I + 1
-                Dim Cancel As Boolean
-                RaiseProgresso(I, Registos.Count, Cancel)
-                If Cancel = False Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(I, Registos.Count, Continuar)
+                If Continuar = False Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(registo.Item1), ParaDiff)
                 ' Max caps how many rows are added. With the default 999999, any shorter list
                 ' is read whole.

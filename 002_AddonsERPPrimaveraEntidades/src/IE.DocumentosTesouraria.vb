@@ -47,9 +47,9 @@ Friend Class IEDocumentosTesouraria
             Dim Registos = Lista()
             For Each registo In Registos
                 I = I + 1
-                Dim Cancel As Boolean
-                RaiseProgresso(I, Registos.Count, Cancel)
-                If Cancel = False Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(I, Registos.Count, Continuar)
+                If Continuar = False Then Return False
                 ' Edita is called with True as its second argument both here and in
                 ' ObterObjecto, so listing and editing load the entity the same way.
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(registo.Item1, True), ParaDiff)

@@ -55,9 +55,9 @@ Friend MustInherit Class IESeries
             Dim Registos = Lista()
             For Each registo In Registos
                 I = I + 1
-                Dim Cancel As Boolean
-                RaiseProgresso(I, Registos.Count, Cancel)
-                If Cancel = False Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(I, Registos.Count, Continuar)
+                If Continuar = False Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Modulo, registo.Item1, registo.Item2), ParaDiff)
                 ' Stops only when exactly Max rows have been added. A Max below 1 never
                 ' matches, so the whole list is read.

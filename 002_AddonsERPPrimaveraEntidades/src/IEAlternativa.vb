@@ -54,11 +54,11 @@ Friend Class IEAlternativa
             Dim Lista = Me.Lista
 
             Dim NumReg As Integer
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             For Each item In Lista
                 NumReg = NumReg + 1
-                Me.RaiseProgresso(NumReg, Lista.Count, Cancel)
-                If Not Cancel Then
+                Me.RaiseProgresso(NumReg, Lista.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 Me.AdicionarLinhaAPartirDeObjecto(Gestor.Edita(item.Item1, item.Item2), ParaDiff)

@@ -37,14 +37,14 @@ Partial Friend Class IEArmazensLocalizacao
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
         Try
             Dim i As Integer
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             Dim Lista = Me.Lista()
             For Each c In Lista
                 i += 1
-                ' Cancel is set through the progress report and checked once per location, before
+                ' Continuar is set through the progress report and checked once per location, before
                 ' that location is read.
-                Me.RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Me.RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Each listed location is read in full from the ERP by its first tuple item.
                 Me.AdicionarLinhaAPartirDeObjecto(Gestor.Edita(c.Item1), ParaDiff)
                 ' Because i starts at 1, a Max of zero or less never matches, and every location

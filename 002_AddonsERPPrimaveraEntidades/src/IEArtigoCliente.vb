@@ -43,12 +43,12 @@ Friend Class IEArtigoCliente
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
         Try
             Dim i As Integer
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             Dim Lista = Me.Lista()
             For Each c In Lista
                 i += 1
-                Me.RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Me.RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Item1 is passed as the article and Item2 as the customer, matching Edita's use
                 ' in ObterObjecto.
                 Me.AdicionarLinhaAPartirDeObjecto(Me.Gestor.Edita(c.Item1, c.Item2), ParaDiff)

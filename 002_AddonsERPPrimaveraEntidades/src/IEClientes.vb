@@ -45,13 +45,13 @@ Class IEClientes
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
         Dim I As Integer
         Dim E As GcpBECliente
-        Dim Cancel As Boolean
+        Dim Continuar As Boolean
         Try
             Dim Lista = Me.Lista()
             For Each Cliente In Lista
                 I += 1
-                RaiseProgresso(I, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(I, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 E = Gestor.Edita(Cliente.Item1)
                 AdicionarLinhaAPartirDeObjecto(E, ParaDiff)
                 If I >= Max Then Return True

@@ -60,9 +60,9 @@ Friend Class IECondicoesPagamento
 
             For Each k In lc
                 i += 1
-                Dim cancel As Boolean
-                RaiseProgresso(i, lc.Count, cancel)
-                If Not cancel Then
+                Dim continuar As Boolean
+                RaiseProgresso(i, lc.Count, continuar)
+                If Not continuar Then
                     Return False
                 End If
 

@@ -44,13 +44,13 @@ Class IEContactos
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
         Dim I As Integer
         Dim E As CrmBEContacto
-        Dim Cancel As Boolean
+        Dim Continuar As Boolean
         Try
             Dim Lista = Me.Lista()
             For Each Contacto In Lista
                 I += 1
-                RaiseProgresso(I, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(I, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 E = Gestor.Edita(Contacto.Item1)
                 AdicionarLinhaAPartirDeObjecto(E, ParaDiff)
                 If I >= Max Then Return True

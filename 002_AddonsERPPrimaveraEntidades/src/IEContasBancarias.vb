@@ -55,12 +55,12 @@ Friend Class IEContasBancarias
         Try
             Dim todos = Me.Lista
             Dim i = 0
-            Dim cancel As Boolean
+            Dim continuar As Boolean
 
             For Each n In todos
                 i += 1
-                RaiseProgresso(i, todos.Count, cancel)
-                If cancel = False Then
+                RaiseProgresso(i, todos.Count, continuar)
+                If continuar = False Then
                     Return False
                 End If
 

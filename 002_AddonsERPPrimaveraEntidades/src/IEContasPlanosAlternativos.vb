@@ -57,8 +57,6 @@ Partial Friend Class IEContasPlanosAlternativos
             For Each itm In Lista
                 i += 1
                 Dim Continuar As Boolean
-                ' This flag has the opposite sense to the journals importer's Cancel: it means
-                ' continue.
                 RaiseProgresso(i, Lista.Count, Continuar)
                 ' A False flag after the progress event ends loading, and the method returns
                 ' False.

@@ -47,11 +47,11 @@ Friend Class IEDepartamento
         Try
             Dim L = Lista()
             Dim Cont As Integer = 0
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             For Each tpl In L
                 Cont += 1
-                RaiseProgresso(Cont, L.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(Cont, L.Count, Continuar)
+                If Not Continuar Then Return False
                 ' The first item of each listed tuple is the key passed to Edita.
                 AdicionarLinhaAPartirDeObjecto(CType(Gestor, IRhpBSDepartamentos).Edita(tpl.Item1), ParaDiff)
                 If Cont >= Max Then Return True

@@ -105,10 +105,10 @@ Partial Friend Class IEDiarios
             Dim i As Integer
             For Each itm In Lista
                 i += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(i, Lista.Count, Cancel)
+                Dim Continuar As Boolean
+                RaiseProgresso(i, Lista.Count, Continuar)
                 ' Rows added before cancelling are not removed here.
-                If Cancel = False Then Return False
+                If Continuar = False Then Return False
                 ' Each tuple carries the three key values, passed in the same order ObterObjecto
                 ' uses for Ano, Diario and TipoLancamento.
                 Dim Obj = Me.Gestor.Edita(itm.Item1, itm.Item2, itm.Item3)

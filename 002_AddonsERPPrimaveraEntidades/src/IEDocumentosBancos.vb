@@ -54,16 +54,16 @@ Class IEDocumentosBancos
     End Function
 
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
-        ' EVITO O WITHEVENT PQ NAO É DECLARADO, MAS PASSA A VARIAVEL CANCEL PARA OS COMMANDS DAS LISTAS
+        ' EVITO O WITHEVENT PQ NAO É DECLARADO, MAS PASSA A VARIAVEL CONTINUAR PARA OS COMMANDS DAS LISTAS
         Dim NumVezes As Integer
-        Dim Cancel As Boolean
+        Dim Continuar As Boolean
 
         Try
             Dim Lista As List(Of Tuple(Of String)) = Me.Lista
             For Each R In Lista
                 NumVezes += 1
-                RaiseProgresso(NumVezes, Lista.Count, Cancel)
-                If Cancel = False Then
+                RaiseProgresso(NumVezes, Lista.Count, Continuar)
+                If Continuar = False Then
                     Return False
                 End If
 

@@ -45,11 +45,11 @@ Friend Class IEDocumentosCompras
         Try
             Dim Tabela = Lista()
             i = 0
-            Dim Cancelar As Boolean
+            Dim Continuar As Boolean
             For Each Compra In Tabela
                 i += 1
-                RaiseProgresso(i, Tabela.Count, Cancelar)
-                If Not Cancelar Then
+                RaiseProgresso(i, Tabela.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 ' Each entry from the listing is reopened by its Item1 key so the row holds

@@ -45,11 +45,11 @@ Friend Class IEDocumentosInternos
         Try
             Dim Tabela = Lista()
             i = 0
-            Dim Cancelar As Boolean
+            Dim Continuar As Boolean
             For Each Interno In Tabela
                 i += 1
-                RaiseProgresso(i, Tabela.Count, Cancelar)
-                If Not Cancelar Then
+                RaiseProgresso(i, Tabela.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 ' The listing is used only for keys. Edita on Item1 loads the full internal

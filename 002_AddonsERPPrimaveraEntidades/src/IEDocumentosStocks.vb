@@ -48,11 +48,11 @@ Friend Class IEDocumentosStocks
         Try
             Dim Tabela = Lista()
             i = 0
-            Dim Cancelar As Boolean
+            Dim Continuar As Boolean
             For Each Stock In Tabela
                 i += 1
-                RaiseProgresso(i, Tabela.Count, Cancelar)
-                If Not Cancelar Then
+                RaiseProgresso(i, Tabela.Count, Continuar)
+                If Not Continuar Then
                     Return False
                 End If
                 ' Each listed entry is reloaded in full by its Item1 key before becoming a

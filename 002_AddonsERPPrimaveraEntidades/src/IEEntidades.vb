@@ -61,9 +61,9 @@ Partial Friend Class IECompanhias
             For Each Registo In registos
 
                 i += 1
-                Dim bCancel As Boolean
-                RaiseProgresso(i, registos.Count, bCancel)
-                If Not bCancel Then
+                Dim bContinuar As Boolean
+                RaiseProgresso(i, registos.Count, bContinuar)
+                If Not bContinuar Then
                     Return False
                 End If
 
@@ -189,9 +189,9 @@ Partial Friend Class IEFamilia
             For Each Registo In registos
 
                 i += 1
-                Dim bCancel As Boolean
-                RaiseProgresso(i, registos.Count, bCancel)
-                If Not bCancel Then
+                Dim bContinuar As Boolean
+                RaiseProgresso(i, registos.Count, bContinuar)
+                If Not bContinuar Then
                     Return False
                 End If
 
@@ -321,9 +321,9 @@ Friend Class IEArtigoFornecedor
             For Each Registo In registos
 
                 i += 1
-                Dim bCancel As Boolean
-                RaiseProgresso(i, registos.Count, bCancel)
-                If Not bCancel Then
+                Dim bContinuar As Boolean
+                RaiseProgresso(i, registos.Count, bContinuar)
+                If Not bContinuar Then
                     Return False
                 End If
 

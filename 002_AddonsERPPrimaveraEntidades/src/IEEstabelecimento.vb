@@ -43,11 +43,11 @@ Friend Class IEEstabelecimento
         Try
             Dim L = Lista()
             Dim Cont As Integer = 0
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             For Each tpl In L
                 Cont += 1
-                RaiseProgresso(Cont, L.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(Cont, L.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Each tuple's first item is the key handed to Edita.
                 AdicionarLinhaAPartirDeObjecto(CType(Gestor, IRhpBSEstabelecimentos).Edita(tpl.Item1), ParaDiff)
                 If Cont >= Max Then Return True

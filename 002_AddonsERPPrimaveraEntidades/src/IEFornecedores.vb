@@ -54,12 +54,12 @@ Friend Class IEFornecedores
         Try
             Dim Lista As List(Of Tuple(Of String)) = Me.Lista()
             Dim Cont = 0
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
 
             For Each Tuple In Lista
                 Cont += 1
-                RaiseProgresso(Cont, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(Cont, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(Tuple.Item1), ParaDiff)
                 If Cont >= Max Then Exit For
             Next

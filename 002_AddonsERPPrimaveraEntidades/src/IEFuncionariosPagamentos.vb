@@ -51,16 +51,16 @@ Friend Class IEFuncionariosPagamentos
             Dim Lista As List(Of Tuple(Of String)) = Me.Lista
             Dim Contador As Integer
 
-            Dim TerminarCargaFicheiros As Boolean
+            Dim Continuar As Boolean
             For Each Chave As Tuple(Of String) In Lista
 
                 Contador += 1
 
-                RaiseProgresso(Contador, Lista.Count, TerminarCargaFicheiros)
+                RaiseProgresso(Contador, Lista.Count, Continuar)
 
                 ' If the flag is False after the progress event, the load stops and returns False.
                 ' Rows already added are kept.
-                If TerminarCargaFicheiros = False Then
+                If Continuar = False Then
                     Return False
                 End If
 

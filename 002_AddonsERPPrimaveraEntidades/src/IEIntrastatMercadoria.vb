@@ -51,11 +51,11 @@ Friend Class IEIntrastatMercadoria
             Dim Lst = Me.Lista
 
             Dim Contador = 0
-            Dim Cancel = False
+            Dim Continuar = False
             For Each Chave In Lst
                 Contador += 1
-                Me.RaiseProgresso(Contador, Lst.Count, Cancel)
-                If Not Cancel Then Return False
+                Me.RaiseProgresso(Contador, Lst.Count, Continuar)
+                If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(CType(Me.Gestor, _IGcpBSIntrastatMercadoria).Edita(Chave.Item1), ParaDiff)
                 ' Stops only on exact equality, so a Max of zero or less loads every key.
                 If Contador = Max Then Return True

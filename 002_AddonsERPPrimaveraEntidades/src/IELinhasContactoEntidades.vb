@@ -55,15 +55,15 @@ Class IELinhasContactoEntidades
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
         Dim I As Integer
         Dim E As CrmBEContacto
-        Dim Cancel As Boolean
+        Dim Continuar As Boolean
         Try
             ' Lines are only reachable through their contacts, so the contact list comes from
             ' a separate contacts importer.
             Dim Lista = New IEContactos(Erp, SMO).Lista()
             For Each Contacto In Lista
                 I += 1
-                RaiseProgresso(I, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(I, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 E = Gestor.Edita(Contacto.Item1)
                 ' Line collections are numbered from 1, and a contact with no lines adds no
                 ' rows. Max counts contacts, not lines, so more than Max rows can be added.

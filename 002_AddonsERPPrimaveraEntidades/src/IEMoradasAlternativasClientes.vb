@@ -86,14 +86,14 @@ Friend Class IEMoradasAlternativasClientes
     Protected Overrides Function ObterDoERPInterno(ParaDiff As Boolean, Optional Max As Integer = 999999) As Boolean
         Try
             Dim i As Integer
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             Dim Lista = Me.Lista()
             For Each c In Lista
                 i += 1
-                ' Cancel comes back from the progress report and is checked before each address is
+                ' Continuar comes back from the progress report and is checked before each address is
                 ' read.
-                Me.RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Me.RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Each address is read by entity type, customer and address code, in that order.
                 Me.AdicionarLinhaAPartirDeObjecto(Gestor.Edita(TipoEntidade, c.Item1, c.Item2), ParaDiff)
                 ' With >=, a Max of zero or less stops after the first address.

@@ -64,12 +64,12 @@ Friend Class IEMoradasAlternativasFornecedores
         Try
             Dim Lista As List(Of Tuple(Of String, String)) = Me.Lista()
             Dim Cont = 0
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
 
             For Each Tuple In Lista
                 Cont += 1
-                RaiseProgresso(Cont, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(Cont, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(Gestor.Edita(TipoEntidade, Tuple.Item1, Tuple.Item2), ParaDiff)
                 If Cont >= Max Then Exit For
             Next

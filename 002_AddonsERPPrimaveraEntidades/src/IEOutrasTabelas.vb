@@ -57,9 +57,9 @@ Friend Class IEPostosTrabalho
             Dim Lista = Me.Lista
             For Each RowGR In Lista
                 i += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Each entry's Item1 is the key passed to Edita, so every row is built from a
                 ' fully loaded entity rather than from the list entry itself.
                 Dim objecto = Gestor.Edita(RowGR.Item1)
@@ -174,9 +174,9 @@ Friend Class IEProducaoSeccoes
             Dim Lista = Me.Lista
             For Each RowGR In Lista
                 i += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 Dim objecto = Gestor.Edita(RowGR.Item1)
                 AdicionarLinhaAPartirDeObjecto(objecto, ParaDiff)
                 If i >= Max Then Return True
@@ -277,9 +277,9 @@ Friend Class IESeccoes
             Dim Lista = Me.Lista
             For Each RowGR In Lista
                 i += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 Dim objecto = Gestor.Edita(RowGR.Item1)
                 AdicionarLinhaAPartirDeObjecto(objecto, ParaDiff)
                 If i >= Max Then Return True
@@ -379,9 +379,9 @@ Friend Class IEOperadores
             Dim Lista = Me.Lista
             For Each RowGR In Lista
                 i += 1
-                Dim Cancel As Boolean
-                RaiseProgresso(i, Lista.Count, Cancel)
-                If Not Cancel Then Return False
+                Dim Continuar As Boolean
+                RaiseProgresso(i, Lista.Count, Continuar)
+                If Not Continuar Then Return False
                 Dim objecto = Gestor.Edita(RowGR.Item1)
                 AdicionarLinhaAPartirDeObjecto(objecto, ParaDiff)
                 If i >= Max Then Return True

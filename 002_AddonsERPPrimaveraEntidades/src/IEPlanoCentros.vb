@@ -47,11 +47,11 @@ Friend Class IEPlanoCentros
         Try
             Dim L = Lista()
             Dim Cont As Integer = 0
-            Dim Cancel As Boolean
+            Dim Continuar As Boolean
             For Each tpl In L
                 Cont += 1
-                RaiseProgresso(Cont, L.Count, Cancel)
-                If Not Cancel Then Return False
+                RaiseProgresso(Cont, L.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Item1 is passed as the year and Item2 as the centre, following the argument
                 ' order of Edita.
                 AdicionarLinhaAPartirDeObjecto(CType(Gestor, ICblBSCentrosCusto).Edita(tpl.Item1, tpl.Item2), ParaDiff)

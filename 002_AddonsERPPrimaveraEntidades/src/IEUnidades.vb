@@ -47,11 +47,11 @@ Friend Class IEUnidades
             Dim Lst = Me.Lista
 
             Dim Contador = 0
-            Dim Cancel = False
+            Dim Continuar = False
             For Each Chave In Lst
                 Contador += 1
-                Me.RaiseProgresso(Contador, Lst.Count, Cancel)
-                If Not Cancel Then Return False
+                Me.RaiseProgresso(Contador, Lst.Count, Continuar)
+                If Not Continuar Then Return False
                 AdicionarLinhaAPartirDeObjecto(CType(Me.Gestor, _IGcpBSUnidades).Edita(Chave.Item1), ParaDiff)
                 ' With >=, Max = 3 stops after the third key, and a Max of zero or less still
                 ' loads one row.

@@ -46,11 +46,11 @@ Friend Class IEZonas
             Dim Lst = Me.Lista
 
             Dim Contador = 0
-            Dim Cancel = False
+            Dim Continuar = False
             For Each Chave In Lst
                 Contador += 1
-                Me.RaiseProgresso(Contador, Lst.Count, Cancel)
-                If Not Cancel Then Return False
+                Me.RaiseProgresso(Contador, Lst.Count, Continuar)
+                If Not Continuar Then Return False
                 ' Chave.Item1 holds the zone key that Edita loads.
                 AdicionarLinhaAPartirDeObjecto(CType(Me.Gestor, _IGcpBSZonas).Edita(Chave.Item1), ParaDiff)
                 ' Max = 2 stops after two zones, and a Max of zero or less still loads the first.
