@@ -41,10 +41,10 @@ Class TiposDocumento
 			' An unmapped type yields a TipoDocumento with empty Codigo and Descricao; Nothing is
 			' returned only after a logged exception.
 			If DicionarioTransactionType2TipoDocumento.ContainsKey(TransactionType) Then Return DicionarioTransactionType2TipoDocumento.Item(TransactionType) _
-			Else Return CType(New TipoDocumento("", ""), TipoDocumento)
+			Else Return New TipoDocumento("", "")
 		Catch ex As Exception
 			Importador.Registo.AdicionaEntrada(Util.CategoriasDeRegisto.TiposDocumentos, ex, 1)
-			Return CType(Nothing, TipoDocumento)
+			Return Nothing
 		End Try
 	End Function
 
