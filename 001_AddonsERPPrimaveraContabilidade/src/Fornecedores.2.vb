@@ -56,9 +56,9 @@ Friend Class Fornecedores
                         RowPrimavera.Morada2 = MoradaCont
                         RowPrimavera.Localidade = Strings.Left(RowSupplierBillingAddress.City, 50)
                         CodigoPostalParser.Parse(RowSupplierBillingAddress.PostalCode, RowSupplierBillingAddress.Country, RowPrimavera.CodigoPostal, RowPrimavera.CodigoPostalLocalidade)
-                        ' When the country is unknown to the ERP, Pais is left unset and only a
-                        ' warning is logged. VerificaEntidadesACriarComPaisEmFaltaNoERP later
-                        ' reports these records.
+                        ' When the country is unknown to the ERP, Pais is left empty and only a
+                        ' warning is logged: the record is created without a country, which
+                        ' PaisExiste accepts.
                         If MotorGcp.PaisExiste(RowSupplierBillingAddress.Country) Then
                             RowPrimavera.Pais = RowSupplierBillingAddress.Country
                         Else
