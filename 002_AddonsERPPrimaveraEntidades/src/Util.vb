@@ -62,13 +62,12 @@ Module Util
             Dim linha = Join(cols.ToArray, ControlChars.Tab)
             linhas.Add(linha)
             For Each LinhaHandle In GridViewPrincipal.GetSelectedRows
-                Dim VisibleRowHandle As Integer = LinhaHandle
                 ' Group rows have no DataRow, so they are skipped.
-                If GridViewPrincipal.IsDataRow(VisibleRowHandle) = False Then Continue For
-                Dim linhaSel As DataRow = GridViewPrincipal.GetDataRow(VisibleRowHandle)
+                If GridViewPrincipal.IsDataRow(LinhaHandle) = False Then Continue For
+                Dim linhaSel As DataRow = GridViewPrincipal.GetDataRow(LinhaHandle)
                 colsValue = New List(Of String)
                 For Each coluna In cols
-                    If Not linhaSel.Table.Columns.Contains(coluna) Then colsValue.Add(Convert.ToString(GridViewPrincipal.GetRowCellValue(VisibleRowHandle, coluna))) : Continue For
+                    If Not linhaSel.Table.Columns.Contains(coluna) Then colsValue.Add(Convert.ToString(GridViewPrincipal.GetRowCellValue(LinhaHandle, coluna))) : Continue For
                     If IsDBNull(linhaSel(coluna)) Then
                         colsValue.Add("")
                     Else
