@@ -3,19 +3,19 @@ Imports System.Runtime.Serialization
 <DataContract()>
 Public Class EntradaRegisto
     <DataMember()>
-    Public ReadOnly Property Codigo As Integer
+    Public Property Codigo As Integer
     <DataMember()>
-    Public ReadOnly Property DataHora As DateTime
+    Public Property DataHora As DateTime
     <DataMember()>
-    Public ReadOnly Property Descricao As String = ""
+    Public Property Descricao As String = ""
     <DataMember()>
-    Public ReadOnly Property Detalhe As String = ""
+    Public Property Detalhe As String = ""
     <DataMember()>
-    Public ReadOnly Property Tipo As EventLogEntryType
+    Public Property Tipo As EventLogEntryType
     <DataMember()>
-    Public ReadOnly Property Categoria As String
+    Public Property Categoria As String
     <DataMember()>
-    Public ReadOnly Property Id As String
+    Public Property Id As String
 
     ''' <summary>
     ''' Detalhe must not be Nothing, because ParaTexto reads its Length. The Integer Id is stored as

@@ -19,7 +19,7 @@ Public Module Util
             SmtpMail.UseDefaultCredentials = False
             SmtpMail.Credentials = New System.Net.NetworkCredential("copiasseguranca@empresa.example", "<SMTP_PASSWORD>")
             SmtpMail.Port = My.Settings.SmtpPorta
-            SmtpMail.EnableSsl = False
+            SmtpMail.EnableSsl = True
             SmtpMail.Host = My.Settings.SmtpServidor
             Enviar = New MailMessage()
             Enviar.From = New MailAddress("copiasseguranca@empresa.example")

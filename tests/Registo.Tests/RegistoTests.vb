@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Runtime.Serialization
 Imports Xunit
 
 Public Class RegistoTests
@@ -26,6 +27,17 @@ Public Class RegistoTests
         Assert.Equal("CadaFormaDeAdicionarLevantaAlterado", Recebidas(3).Categoria)
         Assert.Equal(2, R.Contadores(EventLogEntryType.Error))
         Assert.Equal(5, R.Entradas.Count)
+    End Sub
+
+    <Fact>
+    Public Sub EntradaPassaPeloDataContractSerializer()
+        Dim Entrada As New EntradaRegisto(3, EventLogEntryType.Warning, "Cat", "Descrição", "Detalhe", 7)
+        Dim Serializador As New DataContractSerializer(GetType(EntradaRegisto))
+        Using Memoria As New MemoryStream
+            Serializador.WriteObject(Memoria, Entrada)
+            Memoria.Position = 0
+            Assert.Equal(Entrada.ParaTexto, DirectCast(Serializador.ReadObject(Memoria), EntradaRegisto).ParaTexto)
+        End Using
     End Sub
 
     <Fact>
