@@ -283,7 +283,7 @@ Class PlanoContas
                 ElseIf Existentes.Last.TipoConta = "M" Or Existentes.Last.TipoConta = "CM" Then
                     ' Se a conta de destino já estava definida como destino de movimento não pode transformar a existente em integradora
 
-                    If DicionarioContaCache.ContainsKey(Conta) AndAlso DicionarioContaCache(Conta).DestinoDeMovimento Then
+                    If DicionarioContaCache.ContainsKey(Existentes.Last.Conta) AndAlso DicionarioContaCache(Existentes.Last.Conta).DestinoDeMovimento Then
                         DicionarioAccountIdCache.Add(LinhaSAFPT.AccountID, New AccountId(Regra.AccountID, LinhaSAFPT.AccountID, Conta, Descricao, Util.LinhaEstadoEnum.Erro, LinhaSAFPT.AccountID & " > " & Conta & " A conta de destino  ao ser criada iria transformar a conta " & Existentes.Last.Conta & " numa conta integradora, esta conta estava definida como conta destino de movimento!"))
                         Return False
                     End If

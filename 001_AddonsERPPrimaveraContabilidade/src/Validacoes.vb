@@ -197,7 +197,7 @@ Friend Class Validacoes
     ''' <remarks>
     ''' A verificação é feita em várias etapas;
     ''' 1 - Se não existirem códigos maiores que NumeroCaracteresCodigoEntidades, por exemplo 30, consideramos que não existem problemas com entidades.
-    ''' 2 - Foram seleccionadas as entidades com mais de NumeroCaracteresCodigoEntidades, e os códigos de cada um são truncados a NumeroCaracteresCodigoEntidades, formando-se um dicionário com CodigoTruncado e o Código Original.
+    ''' 2 - Foram seleccionadas as entidades com NumeroCaracteresCodigoEntidades ou mais, e os códigos de cada um são truncados a NumeroCaracteresCodigoEntidades, formando-se um dicionário com CodigoTruncado e o Código Original.
     ''' 3 - No passo anterior, como as entidades são truncadas podem ocorrer colisões fazendo com que pares {CodigoTruncado,CodigoOriginal} distintos se repitam vários CodigoOriginal com um CodigoTruncado, aqui são apuradas essas collisões e apresentandas ao utilizador no Registo. Além disso consideramos que é impossível continuar o processo de Migração uma vez que provocaria o cruzamento de informação de Clientes diferentes.
     '''     Alertamos o utilizador para que não dplique a opção [Criar ErpPrimavera clientes] no separador Opções, ou seja não criar as entidades atraves da migração e criá-las manualmente no ERP Primavera.
     ''' 4 - No último caso, existem códigos maiores que NumeroCaracteresCodigoEntidades , mas que após truncados não entram em colisão com outros códigos truncados, por exemplo se NumeroCaracteresCodigoEntidades =6, os código "CL0000001","CL0000002" não colidem apesar de ao ser truncados, terem o mesmo valor "CL0000" truncado estes códigos permanecem diferentes {"CL0000001","CL0000002"}. Neste caso informamos o utilizador, via Registo, que os códigos vão ser truncados na migração.
@@ -217,12 +217,13 @@ Friend Class Validacoes
             End If
 
             If Problema Then
-                ' Only codes longer than the limit are truncated and grouped, and only groups with
-                ' more than one code count as collisions. With a limit of 6, "CL0000001" and
-                ' "CL0000002" both become "CL0000", which is a collision and blocks the import.
-                ' "CL0000001" and "CL0001002" become "CL0000" and "CL0001", which are distinct, so
-                ' the user is only asked to accept truncation.
-                Dim CodigosTruncados = Lista.Where(Function(Codigo) Codigo.Length > MotorGcp.NumeroCaracteresCodigoEntidades).Select(Function(Codigo) New With {.CodigoTruncado = Codigo.Substring(0, MotorGcp.NumeroCaracteresCodigoEntidades), .Codigo = Codigo}).GroupBy(Function(c) c.CodigoTruncado,
+                ' Codes longer than the limit are truncated and grouped with the codes of exactly its
+                ' length, and only groups with more than one code count as collisions. With a limit
+                ' of 6, "CL0000001" and "CL0000002" both become "CL0000", which is a collision and
+                ' blocks the import, and so do "CL0000" and "CL00001". "CL0000001" and "CL0001002"
+                ' become "CL0000" and "CL0001", which are distinct, so the user is only asked to
+                ' accept truncation.
+                Dim CodigosTruncados = Lista.Where(Function(Codigo) Codigo.Length >= MotorGcp.NumeroCaracteresCodigoEntidades).Select(Function(Codigo) New With {.CodigoTruncado = Codigo.Substring(0, MotorGcp.NumeroCaracteresCodigoEntidades), .Codigo = Codigo}).GroupBy(Function(c) c.CodigoTruncado,
                                                                                                                                                                 Function(CodigoTruncado,
                                        c) New With {.CodigoTruncado = CodigoTruncado, .Grupo = c}).Where(Function(c) c.Grupo.Count > 1).OrderBy(Function(c) c.CodigoTruncado)
 
@@ -373,8 +374,8 @@ Friend Class Validacoes
 
     Public Function ValidaPaisesEmEntidades() As Boolean
         Try
-            If Me.Importador.OpcaoCriarClientes Then
-                'Obter Conjunto dos Países a criar clientes
+            If Me.Importador.OpcaoCriarFornecedores Then
+                'Obter Conjunto dos Países a criar fornecedores
                 Dim PaisesAcriarEmFornecedores As New HashSet(Of String)
                 Dim CountryCode As String
                 For Each SupplierRow In DataSetSAFTPT.Supplier

@@ -47,6 +47,10 @@ Public Class ImportadorTests
             Assert.Equal("2111", .PlanoContas.ObterAccountID("2111").Conta)
             Assert.Equal("2211", .PlanoContas.ObterAccountID("2211").Conta)
             Assert.Null(.PlanoContas.ObterAccountID("7111").Conta)
+            ' 2111 is the target of a SAF-T movement account, so it gets no account below it.
+            Assert.True(.PlanoContas.AdicionarRegra("6226", "211101"))
+            Assert.Equal(Util.LinhaEstadoEnum.Erro, .PlanoContas.ObterAccountID("6226").Estado)
+            Assert.Equal("M", .DataSetERP.PlanoContasERP.FindByConta("2111").TipoConta)
 
             ' Each movement account under 243 gets the next free suffix of the mask.
             Assert.True(.PlanoContas.AdicionarRegrasViaMascara("243*", "2432[##]"))
@@ -174,6 +178,14 @@ Public Class ImportadorTests
         Dim Empresa = Reabrir(Erp)
         Assert.Equal(2, Linhas(Empresa, "CabecMovCBL").Length)
         Assert.Empty(Linhas(Empresa, "Clientes", "Cliente = 'PT510000002'"))
+    End Sub
+
+    <Fact>
+    Public Sub CodigoNoLimiteIgualAOutroTruncadoEColisao()
+        Dim Motor = NovoImportador(NovaEmpresa())
+        Dim Codigos As New List(Of String) From {"C00000000001", "C000000000011"}
+        Assert.False(New Respostas().Executar(Function() Motor.Validacoes.ValidaCodigosEntidades(Codigos, "Clientes")))
+        Assert.Contains("Existem Clientes com códigos com mais do que 12 caractéres, ainda que truncados a 12 caractéres iriam causar colisões", Erros(Motor))
     End Sub
 
     <Fact>
