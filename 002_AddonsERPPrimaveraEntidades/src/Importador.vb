@@ -619,7 +619,7 @@ Friend MustInherit Class Importador
     End Function
     Protected Function HidratarObjectoAPartirDeDicionario(ByRef Objecto As Object, ByRef Dicionario As Dictionary(Of String, String), ByRef Erros As String, Prefixo As String) As Boolean
         Try
-            For Each Chave As String In Dicionario.Keys
+            For Each Chave As String In Dicionario.Keys.Where(AddressOf Colunas.ContainsKey)
                 'procura coluna correspondente
                 Dim ColunaDef As Coluna = Colunas(Chave)
                 If ColunaDef.Prefixo = Prefixo Then

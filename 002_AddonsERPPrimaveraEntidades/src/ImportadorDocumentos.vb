@@ -330,6 +330,7 @@ Friend MustInherit Class ImportadorDocumentos
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If TipoTransacao = TipoTransacaoEnum.Documento Then ERP.DesfazTransaccao()
             Return False
         End Try
     End Function
@@ -358,6 +359,7 @@ Friend MustInherit Class ImportadorDocumentos
                         End If
                         Return False
                     End If
+                    Continue For
                 End If
                 ' When only validating, nothing is written and no progress is raised, so invalid
                 ' documents just stay marked as errors.

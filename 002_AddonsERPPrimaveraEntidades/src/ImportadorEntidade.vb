@@ -192,6 +192,9 @@ Friend MustInherit Class ImportadorEntidade
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If TipoTransacao = TipoTransacaoEnum.Entidade Then
+                DirectCast(Erp, _ErpBS).DesfazTransaccao()
+            End If
             Return False
         End Try
     End Function

@@ -68,6 +68,17 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub Colar_IgnoraAColunaDeMensagemDaGrelha()
+        Ambiente.Executar(
+            Sub(A)
+                Dim I As IDVendas = Novo(A)
+                A.Copiar(Cabecalhos & vbTab & "Mensagem_", Linha("C001", "A001", 3) & vbTab & "Erro antigo")
+                Assert.True(I.Colar())
+                Assert.Equal(Importador.EnumEstado.Insere, CType(I.Tabela.Rows(0)("Estado_"), Importador.EnumEstado))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Processa_GravaOsDocumentos()
         Ambiente.Executar(
             Sub(A)
@@ -108,14 +119,17 @@ Public Class VendasTests
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub Processa_DocumentoInvalido_DesfazOsOutrosEMarcaErro()
+    ''' <summary>Ignoring errors, the valid document is written; else it is undone too.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Processa_DocumentoInvalido_MarcaErro(IgnorarErros As Boolean)
         Ambiente.Executar(
             Sub(A)
                 Dim I As IDVendas = Colado(A, Linha("C001", "A001", 3), Linha("C999", "A001", 1))
                 I.TipoTransacao = ImportadorDocumentos.TipoTransacaoEnum.TodosDocumentos
-                Assert.False(I.Processa(False, False))
-                Assert.False(A.Abrir().Comercial.Vendas.Existe("000", "FA", "A", 3))
+                Assert.Equal(IgnorarErros, I.Processa(False, IgnorarErros))
+                Assert.Equal(IgnorarErros, A.Abrir().Comercial.Vendas.Existe("000", "FA", "A", 3))
                 Dim Invalida As DataRow = I.Tabela.Select("C_Entidade = 'C999'").Single()
                 Assert.Equal(Importador.EnumEstado.Erro, CType(Invalida("Estado_"), Importador.EnumEstado))
                 Assert.Contains("C999", CStr(Invalida("Mensagem_")))
