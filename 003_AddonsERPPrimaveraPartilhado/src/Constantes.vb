@@ -1091,7 +1091,7 @@ Public Module Constantes
     Public Const ConstNomeTabelaExerciciosCBL As String = "ExerciciosCBL"
 
     ' Seguro
-    Public Const ConstCodSeguro As String = "ConstCodSeguro"
+    Public Const ConstCodSeguro As String = "CodSeguro"
 
     'Profissões
     Public Const ConstProfissao As String = "Profissao"
