@@ -103,7 +103,7 @@ Public Class GrelhaRegistoTests
         Return Texto.ToString
     End Function
 
-    ''' <summary>A new self-signed certificate with its key, made by openssl.</summary>
+    ''' <summary>A new self-signed certificate with its key, made by openssl in a folder it then removes.</summary>
     Private Shared Function CertificadoDoServidor() As X509Certificate2
         Dim Pasta = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
         Directory.CreateDirectory(Pasta)
@@ -114,7 +114,9 @@ Public Class GrelhaRegistoTests
                 Processo.WaitForExit()
             End Using
         Next
-        Return New X509Certificate2(Path.Combine(Pasta, "certificado.pfx"), "")
+        Dim Certificado As New X509Certificate2(Path.Combine(Pasta, "certificado.pfx"), "")
+        Directory.Delete(Pasta, True)
+        Return Certificado
     End Function
 
 End Class
